@@ -104,9 +104,6 @@ Public Class MdbsRTU
             COM.BaudRate = velocidad
             COM.Handshake = IO.Ports.Handshake.None
 
-            COM.ReceivedBytesThreshold = 1
-
-            COM.DiscardNull = False
             COM.ReadBufferSize = 600
             COM.WriteBufferSize = 260
 

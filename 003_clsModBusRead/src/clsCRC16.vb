@@ -109,5 +109,14 @@ Public Class clsCRC16
 
     End Function
 
+    ''' <summary>
+    ''' Appends the CRC16 of the whole frame, high half first, as PackRd places it.
+    ''' </summary>
+    Public Sub agregaCRC(ByRef trama() As Byte)
+        Dim CRC As UInt16 = CRC16(trama, trama.Length)
+        ReDim Preserve trama(trama.Length + 1)
+        trama(trama.Length - 2) = CType(CRC >> 8, Byte)
+        trama(trama.Length - 1) = CType(CRC And &HFF, Byte)
+    End Sub
 
 End Class
