@@ -165,13 +165,13 @@ Public Class MainForm
     Private Sub btnLeerConfiguracion_Click(sender As System.Object, e As System.EventArgs) Handles btnLeerConfiguracion.Click
         leerPlacas.setMDB(MDB)
         leerPlacas.setMainForm(Me)
-        leerPlacas.c()
+        leerPlacas.leer()
     End Sub
 
     Private Sub btnConfigurarPlaca_Click(sender As System.Object, e As System.EventArgs) Handles btnConfigurarPlaca.Click
         configurarPlacas.setMDB(MDB)
         configurarPlacas.setMainForm(Me)
-        configurarPlacas.a()
+        configurarPlacas.Configurar()
     End Sub
 
     ''' <summary>
@@ -184,7 +184,7 @@ Public Class MainForm
 
         detectorPlacas.setMainForm(Me)
         detectorPlacas.setMDB(MDB)
-        detectorPlacas.b()
+        detectorPlacas.detectar()
 
     End Sub
 

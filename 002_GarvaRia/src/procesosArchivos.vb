@@ -21,6 +21,8 @@ Public Class procesosArchivos
         ' its extension.
         Dim dirInfo As DirectoryInfo = New DirectoryInfo("placas/")
         Dim Filesitems() As FileInfo = dirInfo.GetFiles
+        ' By name, as Windows lists them; Mono gives the directory's own order.
+        Array.Sort(Filesitems, Function(a, b) String.CompareOrdinal(a.Name, b.Name))
         Dim placaActual As New placa
         Dim XMLDoc As New XmlDocument
         ' Stops the load from fetching external DTDs or entities that the file refers to.
@@ -28,8 +30,8 @@ Public Class procesosArchivos
         ' A file that is not valid XML, or that lacks codigoPlaca, nombre or descripcion, throws
         ' and aborts the whole constructor.
         For Each fileItem As FileInfo In Filesitems
-            XMLDoc.Load("placas/" & fileItem.ToString)
-            placaActual.nombreArchivo = fileItem.ToString
+            XMLDoc.Load("placas/" & fileItem.Name)
+            placaActual.nombreArchivo = fileItem.Name
             placaActual.codigoPlaca = Integer.Parse(XMLDoc.SelectSingleNode("/Data/codigoPlaca").InnerText)
             placaActual.etiquetaTitulo = XMLDoc.SelectSingleNode("/Data/nombre").InnerText
             placaActual.descripcion = XMLDoc.SelectSingleNode("/Data/descripcion").InnerText
