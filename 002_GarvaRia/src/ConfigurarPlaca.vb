@@ -24,6 +24,7 @@ Public Class ConfigurarPlaca
 
     Public Sub Configurar()
         datosEnteros.Clear()
+        datosBooleanos.Clear()
         obtieneDatos(mainForm.layoutParametros)
         Me.formAguarde.ProgressBar1.Maximum = datosEnteros.Count + datosBooleanos.Count
         Me.formAguarde.setValor(0)
@@ -83,9 +84,9 @@ Public Class ConfigurarPlaca
                     MsgBox("La placa no esta en modo programación.", MsgBoxStyle.Critical)
                 End If
 
-                MDB.desconectar()
-
             End If
+
+            MDB.desconectar()
             Me.formAguarde.cerrarAsync()
 
 

@@ -114,7 +114,7 @@ Public Class DetectarPlaca
         Catch ex As Exception
 
             MsgBox("¿LA PLACA SE ENCUENTRA CONECTADA EN EL PUERTO SERIE" + Chr(13) + " DE LA PC CORRECTO Y EN MODO PROGRAMACION?" + Chr(13) + Chr(13) + "Error al ejecutar proceso" + Chr(13) + ex.Message, MsgBoxStyle.Critical, "Error de comunicación")
-
+            MDB.desconectar()
             Me.formAguarde.cerrarAsync()
 
         End Try

@@ -62,9 +62,9 @@ Public Class LeerPlaca
 
                 End If
 
-                MDB.desconectar()
-
             End If
+
+            MDB.desconectar()
 
 
             Me.formAguarde.cerrarAsync()
