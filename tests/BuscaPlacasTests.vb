@@ -1,15 +1,4 @@
-Imports CommunicacionModbusRTU
-
 Public Class BuscaPlacasTests
-
-    ''' <summary>Writes one register of the board stand-in on /dev/ttyUSB0.</summary>
-    Private Shared Sub escribeRegistro(ByVal registro As UShort, ByVal valor As Short)
-        Dim mdb As New MdbsRTU
-        mdb.configurar("/dev/ttyUSB0", 9600)
-        mdb.conectar()
-        mdb.comando06(registro, valor)
-        mdb.desconectar()
-    End Sub
 
     Private Shared Function buscar(ByVal puerto As String) As ExpanSetupBuscaPlacas.Form1
         Dim f As New ExpanSetupBuscaPlacas.Form1
@@ -23,22 +12,21 @@ Public Class BuscaPlacasTests
     <Fact>
     Public Sub ListaLaPlacaEnModoRun()
         Using New Ventanas
-            escribeRegistro(407, 0)
+            Ventanas.EscribeRegistros(407, 0)
             Try
                 Dim f = buscar("/dev/ttyUSB0")
                 Assert.Equal({"Id 1: Expansión Analógica - Código: 12 - Versión Impreso: 3 - Versión Firmware: 1.53 - Modo: RUN"}, f.lstPlacas.Items.Cast(Of String))
                 f.Close()
             Finally
-                escribeRegistro(407, enumModos.PROGRAMACION)
+                Ventanas.EscribeRegistros(407, enumModos.PROGRAMACION)
             End Try
         End Using
     End Sub
 
     <Fact>
     Public Sub SinPlacasLaListaQuedaVaciaYLoAvisa()
-        Dim linea As Process = Process.Start("socat", "pty,raw,echo=0,link=/dev/ttyUSB9 pty,raw,echo=0,link=/tmp/lineaMuda")
+        Dim linea As Process = Ventanas.LineaMuda()
         Try
-            Ventanas.Esperar(Function() IO.File.Exists("/dev/ttyUSB9"), 10)
             Using v As New Ventanas
                 Dim f = buscar("/dev/ttyUSB9")
                 Ventanas.Esperar(Function() v.Mensajes.Count > 0)

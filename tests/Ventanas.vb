@@ -43,6 +43,35 @@ Public Class Ventanas
         Loop
     End Sub
 
+    ''' <summary>A serial line, /dev/ttyUSB9, that nothing answers on; kill it when done.</summary>
+    Public Shared Function LineaMuda() As Process
+        Dim linea As Process = Process.Start("socat", "pty,raw,echo=0,link=/dev/ttyUSB9 pty,raw,echo=0,link=/tmp/lineaMuda")
+        Esperar(Function() IO.File.Exists("/dev/ttyUSB9"), 10)
+        Return linea
+    End Function
+
+    ''' <summary>Reads registers of the board stand-in on /dev/ttyUSB0.</summary>
+    Public Shared Function LeeRegistros(ByVal registro As UShort, ByVal cantidad As UShort) As Short()
+        Dim valores(0) As Short
+        Dim mdb As New CommunicacionModbusRTU.MdbsRTU
+        mdb.configurar("/dev/ttyUSB0", 9600)
+        mdb.conectar()
+        mdb.comando04(registro, valores, cantidad)
+        mdb.desconectar()
+        Return valores
+    End Function
+
+    ''' <summary>Writes registers of the board stand-in on /dev/ttyUSB0, one by one.</summary>
+    Public Shared Sub EscribeRegistros(ByVal registro As UShort, ByVal ParamArray valores As Short())
+        Dim mdb As New CommunicacionModbusRTU.MdbsRTU
+        mdb.configurar("/dev/ttyUSB0", 9600)
+        mdb.conectar()
+        For i As Integer = 0 To valores.Length - 1
+            mdb.comando06(registro + i, valores(i))
+        Next
+        mdb.desconectar()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         activo = False
     End Sub
