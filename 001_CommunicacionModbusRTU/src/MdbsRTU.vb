@@ -297,7 +297,7 @@ Public Class MdbsRTU
             tx(4) = l
             tx(5) = h
             Int16HL(val.Count * 2, h, l) 'cantidad de bytes a seguir x 2
-            tx(6) = l
+            tx(6) = h
 
             ' Data starts at tx(7), two bytes per value, high byte first. Value 0 goes to tx(7)
             ' and tx(8).

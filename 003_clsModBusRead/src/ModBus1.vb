@@ -262,7 +262,7 @@ Public Class ModBus1
             Case &H3S, &H4S                            'Respuesta a lectura de registros
                 ' Capped to an even number of received bytes so that every pair is complete.
                 L = Math.Min(CInt(R(St + 2)), ((R.Length - St - 3) \ 2) * 2)
-                ReDim LC.Recibido(L \ 2)
+                ReDim LC.Recibido(L \ 2 - 1)
                 j = 0
                 For i = 0 To L - 1 Step 2
                     ' Registers arrive high byte first. Swapping the bytes lets BitConverter read
