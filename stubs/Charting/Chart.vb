@@ -132,9 +132,16 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Private Shared ReadOnly colores As Color() = {Color.Teal, Color.Gold, Color.Red, Color.RoyalBlue, Color.Green, Color.DarkOrange, Color.Purple, Color.Brown}
         Private arrastre As Integer = -1
 
+        Private WithEvents repinta As New Timer With {.Interval = 500, .Enabled = True}
+
         Public Sub New()
             DoubleBuffered = True
             BackColor = Color.White
+        End Sub
+
+        ''' <summary>Points are added without telling the chart, so it repaints itself.</summary>
+        Private Sub repinta_Tick(sender As Object, e As EventArgs) Handles repinta.Tick
+            Invalidate()
         End Sub
 
         ''' <summary>Gives each series without a colour its own colour of the palette.</summary>
