@@ -127,38 +127,42 @@ Public Class CurvaValor
         saveFileDialog1.Filter = "Archivo separado por comas (*.csv)|*.csv"
         checkFileType = (saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK)
 
+        If checkFileType Then guardaCSV(saveFileDialog1.FileName)
+
+    End Sub
+
+    Public Sub guardaCSV(ByVal archivo As String)
+
         Dim archivoSalida As Stream = Nothing
         Dim escritor As StreamWriter = Nothing
 
-        If checkFileType Then
-            archivoSalida = System.IO.File.Create(saveFileDialog1.FileName)
-            ' Encoding.Default is the system ANSI code page, and fields are separated by ';'.
-            escritor = New System.IO.StreamWriter(archivoSalida, System.Text.Encoding.Default)
-            Dim tempStr = "Tiempo"
+        archivoSalida = System.IO.File.Create(archivo)
+        ' Encoding.Default is the system ANSI code page, and fields are separated by ';'.
+        escritor = New System.IO.StreamWriter(archivoSalida, System.Text.Encoding.Default)
+        Dim tempStr = "Tiempo"
+        For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
+            tempStr &= ";" & mySerie.Name
+        Next
+        escritor.WriteLine(tempStr)
+
+        Dim indice As Integer = 0
+        ' Rows follow series 0. Every other series is read at the same index, so points are
+        ' paired by position, not by time, and each series needs at least as many points as
+        ' series 0.
+        For Each punto As DataVisualization.Charting.DataPoint In Chart1.Series(0).Points
+
+            Dim temp As String = ""
+            Dim f As Date = Date.FromOADate(punto.XValue)
+            Dim y = f.ToString
+            temp = y
             For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
-                tempStr &= ";" & mySerie.Name
+                Dim str1 As String = mySerie.Points(indice).YValues(0).ToString
+                temp &= ";" & str1
             Next
-            escritor.WriteLine(tempStr)
-
-            Dim indice As Integer = 0
-            ' Rows follow series 0. Every other series is read at the same index, so points are
-            ' paired by position, not by time, and each series needs at least as many points as
-            ' series 0.
-            For Each punto As DataVisualization.Charting.DataPoint In Chart1.Series(0).Points
-
-                Dim temp As String = ""
-                Dim f As Date = Date.FromOADate(punto.XValue)
-                Dim y = f.ToString
-                temp = y
-                For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
-                    Dim str1 As String = mySerie.Points(indice).YValues(0).ToString
-                    temp &= ";" & str1
-                Next
-                indice += 1
-                escritor.WriteLine(temp)
-            Next
-            escritor.Close()
-        End If
+            indice += 1
+            escritor.WriteLine(temp)
+        Next
+        escritor.Close()
 
     End Sub
 

@@ -176,7 +176,6 @@ Partial Class Monitor
         Me.Button4.Text = "Estado de  BUFFERS"
         Me.Button4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.Button4.UseVisualStyleBackColor = True
-        Me.Button4.Visible = False
         '
         'Label6
         '
