@@ -6,6 +6,14 @@
 set -u
 here=$(cd "$(dirname "$0")" && pwd)
 work=$(mktemp -d)
+socat_pid= board_pid=
+limpia() {
+    kill $board_pid $socat_pid 2>/dev/null
+    wait $board_pid $socat_pid 2>/dev/null
+    rm -rf "$work"
+}
+trap limpia EXIT
+trap 'exit 143' INT TERM
 gcc -shared -fPIC -O2 -o "$work/ptyfix.so" "$here/ptyfix.c" -ldl || exit 1
 socat pty,raw,echo=0,link=/dev/ttyUSB0 "pty,raw,echo=0,link=$work/board" &
 socat_pid=$!
@@ -14,8 +22,3 @@ for _ in $(seq 50); do [ -e /dev/ttyUSB0 ] && [ -e "$work/board" ] && break; sle
 board_pid=$!
 sleep 2
 LD_PRELOAD="$work/ptyfix.so" "$@"
-rc=$?
-kill "$board_pid" "$socat_pid" 2>/dev/null
-wait "$board_pid" "$socat_pid" 2>/dev/null
-rm -rf "$work"
-exit $rc
