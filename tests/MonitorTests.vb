@@ -1,0 +1,154 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms.DataVisualization.Charting
+
+''' <summary>The Monitor window against the board stand-in, and its chart's own figures.</summary>
+Public Class MonitorTests
+
+    Private Shared Function monitorAbierto(Optional ByVal id As Integer = 1) As Monitor
+        Dim m As New Monitor
+        m.setconfActual("expansion_analogica.xml")
+        m.Show()
+        Ventanas.Esperar(Function() m.layoutGraficasHistoricas.Controls.Count > 0 AndAlso m.btnIniciar.Enabled)
+        m.bxPuerto.SelectedItem = "/dev/ttyUSB0"
+        m.bxIdModbus.Value = id
+        Return m
+    End Function
+
+    Private Shared Function curva(ByVal m As Monitor) As CurvaValor
+        Return m.layoutGraficasHistoricas.Controls(0)
+    End Function
+
+    Private Shared Function textoBuffers() As String
+        Return Application.OpenForms.OfType(Of bufferStatus)().Last().TextBox1.Text
+    End Function
+
+    Private Shared Sub pausa(ByVal segundos As Double)
+        Dim hasta As Date = Date.Now.AddSeconds(segundos)
+        Ventanas.Esperar(Function() Date.Now > hasta)
+    End Sub
+
+    Private Shared Function editores(ByVal m As Monitor) As Object()
+        Return m.layoutParametros.layoutValoresInstantaneos.Controls.Cast(Of Object).ToArray()
+    End Function
+
+    Private Shared Function subParametro(ByVal condicional As formSelectCondicional) As Object
+        Return condicional.LayoutSubParametros.Controls(0)
+    End Function
+
+    <Fact>
+    Public Sub MonitorearLlevaLosRegistrosALasGraficasHastaParar()
+        Using New Ventanas
+            Ventanas.EscribeRegistros(30, 215, -40)
+            Dim m = monitorAbierto()
+            m.btnIniciar.PerformClick()
+            m.Button4.PerformClick()
+            Dim c = curva(m)
+            Ventanas.Esperar(Function() c.Chart1.Series(1).Points.Count >= 2, 20)
+            Assert.Equal(21.5, c.Chart1.Series(0).Points(0).YValues(0))
+            Assert.Equal(-4.0, c.Chart1.Series(1).Points(0).YValues(0))
+            Assert.Equal("21.5", c.dataGridReferencias.Rows(0).Cells(3).Value)
+            Ventanas.Esperar(Function() textoBuffers().Contains("-----"), 10)
+            Assert.Contains("OK    [DIR=30 ] [cantidad = 2 ]215 # -40 # ", textoBuffers())
+
+            m.btnFrenar.PerformClick()
+            Dim puntos As Integer = c.Chart1.Series(0).Points.Count
+            pausa(3)
+            Assert.Equal(puntos, c.Chart1.Series(0).Points.Count)
+            Assert.True(m.btnIniciar.Enabled)
+            m.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeerYEscribirDelMonitorVanYVuelvenDeLaPlaca()
+        Using New Ventanas
+            ' 20 Setpoint 123.4, 21 Modo 1, 22 bit 2 on, 23 Control Encendido, 24 Histéresis 2.5.
+            Ventanas.EscribeRegistros(20, 1234, 1, 4, 1, 25)
+            Dim m = monitorAbierto()
+            m.btnIniciar.PerformClick()
+            m.btnRefrescar.PerformClick()
+            Ventanas.Esperar(Function() Not m.layoutParametros.Controls.ContainsKey("labelAguarde"))
+            Dim e = editores(m)
+            Assert.Equal(123.4, e(0).getValorConfigurado())
+            Assert.Equal(1, e(1).getValorConfigurado())
+            Assert.True(e(2).getValorConfigurado())
+            Assert.Equal(1, e(3).getValorConfigurado())
+            Assert.Equal(2.5, subParametro(e(3)).getValorConfigurado())
+
+            e(0).setValorConfigurado(50.5)
+            e(1).setValorConfigurado(0)
+            e(2).setValorConfigurado(False)
+            subParametro(e(3)).setValorConfigurado(1.5)
+            m.btnEscribir.PerformClick()
+            Ventanas.Esperar(Function() Not m.layoutParametros.Controls.ContainsKey("labelAguarde"))
+            m.btnFrenar.PerformClick()
+            Assert.Equal(New Short() {505, 0, 0, 1, 15}, Ventanas.LeeRegistros(20, 5))
+            m.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnBloqueSinRespuestaQuedaEnErrorYSinPuntos()
+        Using New Ventanas
+            Dim m = monitorAbierto(5)
+            m.btnIniciar.PerformClick()
+            m.Button4.PerformClick()
+            Ventanas.Esperar(Function() textoBuffers().Contains("ERROR [DIR=30 ] [cantidad = 2 ]" & Environment.NewLine), 15)
+            pausa(2)
+            Assert.Equal(0, curva(m).Chart1.Series(0).Points.Count)
+            m.btnFrenar.PerformClick()
+            m.Close()
+        End Using
+    End Sub
+
+    ''' <summary>A chart built as the Monitor builds it, with points 10 s apart from t0.</summary>
+    Private Shared Function curvaConPuntos(ByVal t0 As Date) As CurvaValor
+        Dim c As New CurvaValor
+        For Each etiqueta In {"Temperatura 1", "Temperatura 2"}
+            Dim v As New CurvaValor.Values
+            v.etiqueta = etiqueta
+            v.decimales = 1
+            c.valores.Add(v)
+        Next
+        c.render()
+        Dim y0 As Double() = {10, 20, 30, 25}
+        Dim y1 As Double() = {1, 2, 3, 4}
+        For i As Integer = 0 To 3
+            c.Chart1.Series(0).Points.AddXY(t0.AddSeconds(10 * i), New Object() {y0(i)})
+            c.Chart1.Series(1).Points.AddXY(t0.AddSeconds(10 * i), New Object() {y1(i)})
+        Next
+        Return c
+    End Function
+
+    <Fact>
+    Public Sub ElCsvTieneLaCabeceraYUnaLineaPorPunto()
+        Dim t0 As New Date(2026, 3, 1, 10, 0, 0)
+        Dim archivo As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
+        curvaConPuntos(t0).guardaCSV(archivo)
+        Assert.Equal({"Tiempo;Temperatura 1;Temperatura 2",
+                      t0.ToString() & ";10;1", t0.AddSeconds(10).ToString() & ";20;2",
+                      t0.AddSeconds(20).ToString() & ";30;3", t0.AddSeconds(30).ToString() & ";25;4"}, File.ReadAllLines(archivo))
+    End Sub
+
+    <Fact>
+    Public Sub LaRegionSeleccionadaDaInicioFinDuracionValorYDelta()
+        Dim t0 As New Date(2026, 3, 1, 10, 0, 0)
+        Dim c = curvaConPuntos(t0)
+        Dim area = c.Chart1.ChartAreas(0)
+        area.CursorX.SelectionStart = t0.AddSeconds(25).ToOADate()
+        area.CursorX.SelectionEnd = t0.AddSeconds(5).ToOADate()
+        ' What the chart raises when a drag across it ends.
+        GetType(CurvaValor).GetMethod("chartCursorPositionChanging", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {c.Chart1, New CursorEventArgs(area)})
+
+        Assert.Equal(t0.AddSeconds(5).ToString(), c.lblMainCursorPosition.Text)
+        Assert.Equal(t0.AddSeconds(25).ToString(), c.lblSecondCursorPosition.Text)
+        Assert.Equal("20 segundos", c.lblDeltaRegla.Text)
+        Assert.Equal("5 segundos", c.lblTiempoDiferencial.Text)
+        Assert.Equal(FormatNumber(15), c.dataGridReferencias.Rows(0).Cells(4).Value)
+        Assert.Equal(FormatNumber(10), c.dataGridReferencias.Rows(0).Cells(5).Value)
+        Assert.Equal(FormatNumber(1.5), c.dataGridReferencias.Rows(1).Cells(4).Value)
+        Assert.Equal(FormatNumber(1), c.dataGridReferencias.Rows(1).Cells(5).Value)
+    End Sub
+
+End Class
