@@ -2,23 +2,15 @@ Imports System.IO
 
 Public Class AbrirGuardarTests
 
-    Private Shared Function subParametro(ByVal condicional As formSelectCondicional) As Object
-        Return condicional.LayoutSubParametros.Controls(0)
-    End Function
-
-    Private Shared Function editores(ByVal layout As TableLayoutPanel) As Object()
-        Return layout.Controls.Cast(Of Object).ToArray()
-    End Function
-
     ''' <summary>Changes one editor of each kind of the first board, conditional included.</summary>
     Private Shared Sub cambiaValores(ByVal f As MainForm)
-        Dim e = editores(f.layoutParametros)
+        Dim e = Ventanas.Editores(f.layoutParametros)
         e(1).setValorConfigurado(-12.5)
         e(3).setValorConfigurado(70000)
         e(4).setValorConfigurado(5)
         e(5).setValorConfigurado(True)
         e(7).setValorConfigurado(1)
-        subParametro(e(7)).setValorConfigurado(2)
+        Ventanas.SubParametro(e(7)).setValorConfigurado(2)
     End Sub
 
     Private Shared Function guardar(ByVal codigo As Integer, ByVal table As TableLayoutPanel, ByVal extension As String) As String
@@ -47,14 +39,14 @@ Public Class AbrirGuardarTests
             abre.AbrirArchivo(archivo)
 
             Assert.Equal(0, f.bxPlacaSeleccionada.SelectedIndex)
-            Dim e = editores(f.layoutParametros)
+            Dim e = Ventanas.Editores(f.layoutParametros)
             Assert.Equal(-12.5, e(1).getValorConfigurado())
             Assert.Equal(50.0, e(2).getValorConfigurado())
             Assert.Equal(70000.0, e(3).getValorConfigurado())
             Assert.Equal(5, e(4).getValorConfigurado())
             Assert.True(e(5).getValorConfigurado())
             Assert.Equal(1, e(7).getValorConfigurado())
-            Assert.Equal(2, subParametro(e(7)).getValorConfigurado())
+            Assert.Equal(2, Ventanas.SubParametro(e(7)).getValorConfigurado())
             f.Close()
         End Using
     End Sub
@@ -76,7 +68,7 @@ Public Class AbrirGuardarTests
             Ventanas.Esperar(Function() v.Mensajes.Count > 0)
             Assert.Contains("desconocida", v.Mensajes(0))
             Assert.Equal(1, f.bxPlacaSeleccionada.SelectedIndex)
-            Assert.Equal(1.0, editores(f.layoutParametros)(0).getValorConfigurado())
+            Assert.Equal(1.0, Ventanas.Editores(f.layoutParametros)(0).getValorConfigurado())
             f.Close()
         End Using
     End Sub
@@ -88,12 +80,12 @@ Public Class AbrirGuardarTests
             m.setconfActual("expansion_analogica.xml")
             m.Show()
             Ventanas.Esperar(Function() m.layoutParametros.layoutValoresInstantaneos.Controls.Count > 0)
-            Dim e = editores(m.layoutParametros.layoutValoresInstantaneos)
+            Dim e = Ventanas.Editores(m.layoutParametros.layoutValoresInstantaneos)
             e(0).setValorConfigurado(123.4)
             e(1).setValorConfigurado(1)
             e(2).setValorConfigurado(True)
             e(3).setValorConfigurado(1)
-            subParametro(e(3)).setValorConfigurado(2.5)
+            Ventanas.SubParametro(e(3)).setValorConfigurado(2.5)
             Dim archivo = guardar(12, m.layoutParametros.layoutValoresInstantaneos, "pexp")
             m.Close()
 
@@ -106,12 +98,12 @@ Public Class AbrirGuardarTests
             abre.table = otro.layoutParametros.layoutValoresInstantaneos
             abre.AbrirArchivo(archivo)
 
-            e = editores(otro.layoutParametros.layoutValoresInstantaneos)
+            e = Ventanas.Editores(otro.layoutParametros.layoutValoresInstantaneos)
             Assert.Equal(123.4, e(0).getValorConfigurado())
             Assert.Equal(1, e(1).getValorConfigurado())
             Assert.True(e(2).getValorConfigurado())
             Assert.Equal(1, e(3).getValorConfigurado())
-            Assert.Equal(2.5, subParametro(e(3)).getValorConfigurado())
+            Assert.Equal(2.5, Ventanas.SubParametro(e(3)).getValorConfigurado())
             otro.Close()
         End Using
     End Sub

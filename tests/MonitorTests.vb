@@ -28,14 +28,6 @@ Public Class MonitorTests
         Ventanas.Esperar(Function() Date.Now > hasta)
     End Sub
 
-    Private Shared Function editores(ByVal m As Monitor) As Object()
-        Return m.layoutParametros.layoutValoresInstantaneos.Controls.Cast(Of Object).ToArray()
-    End Function
-
-    Private Shared Function subParametro(ByVal condicional As formSelectCondicional) As Object
-        Return condicional.LayoutSubParametros.Controls(0)
-    End Function
-
     <Fact>
     Public Sub MonitorearLlevaLosRegistrosALasGraficasHastaParar()
         Using New Ventanas
@@ -69,17 +61,17 @@ Public Class MonitorTests
             m.btnIniciar.PerformClick()
             m.btnRefrescar.PerformClick()
             Ventanas.Esperar(Function() Not m.layoutParametros.Controls.ContainsKey("labelAguarde"))
-            Dim e = editores(m)
+            Dim e = Ventanas.Editores(m.layoutParametros.layoutValoresInstantaneos)
             Assert.Equal(123.4, e(0).getValorConfigurado())
             Assert.Equal(1, e(1).getValorConfigurado())
             Assert.True(e(2).getValorConfigurado())
             Assert.Equal(1, e(3).getValorConfigurado())
-            Assert.Equal(2.5, subParametro(e(3)).getValorConfigurado())
+            Assert.Equal(2.5, Ventanas.SubParametro(e(3)).getValorConfigurado())
 
             e(0).setValorConfigurado(50.5)
             e(1).setValorConfigurado(0)
             e(2).setValorConfigurado(False)
-            subParametro(e(3)).setValorConfigurado(1.5)
+            Ventanas.SubParametro(e(3)).setValorConfigurado(1.5)
             m.btnEscribir.PerformClick()
             Ventanas.Esperar(Function() Not m.layoutParametros.Controls.ContainsKey("labelAguarde"))
             m.btnFrenar.PerformClick()

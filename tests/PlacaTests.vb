@@ -11,14 +11,6 @@ Public Class PlacaTests
         Return f
     End Function
 
-    Private Shared Function editores(ByVal f As MainForm) As Object()
-        Return f.layoutParametros.Controls.Cast(Of Object).ToArray()
-    End Function
-
-    Private Shared Function subParametro(ByVal condicional As formSelectCondicional) As Object
-        Return condicional.LayoutSubParametros.Controls(0)
-    End Function
-
     <Fact>
     Public Sub DetectarSeleccionaLaPlacaYUnCodigoDesconocidoNo()
         Using v As New Ventanas
@@ -53,7 +45,7 @@ Public Class PlacaTests
             Dim f = ventanaPrincipal()
             f.btnLeerConfiguracion.PerformClick()
 
-            Dim e = editores(f)
+            Dim e = Ventanas.Editores(f.layoutParametros)
             Assert.Equal(-12.5, e(1).getValorConfigurado())
             Assert.Equal(60000.0, e(2).getValorConfigurado())
             Assert.Equal(70000.0, e(3).getValorConfigurado())
@@ -61,7 +53,7 @@ Public Class PlacaTests
             Assert.True(e(5).getValorConfigurado())
             Assert.False(e(6).getValorConfigurado())
             Assert.Equal(1, e(7).getValorConfigurado())
-            Assert.Equal(2, subParametro(e(7)).getValorConfigurado())
+            Assert.Equal(2, Ventanas.SubParametro(e(7)).getValorConfigurado())
             f.Close()
         End Using
     End Sub
@@ -71,7 +63,7 @@ Public Class PlacaTests
         Using New Ventanas
             Ventanas.EscribeRegistros(15, &H102)
             Dim f = ventanaPrincipal()
-            Dim e = editores(f)
+            Dim e = Ventanas.Editores(f.layoutParametros)
             e(1).setValorConfigurado(-3.5)
             e(2).setValorConfigurado(40000)
             e(3).setValorConfigurado(131073)
@@ -79,7 +71,7 @@ Public Class PlacaTests
             e(5).setValorConfigurado(True)
             e(6).setValorConfigurado(True)
             e(7).setValorConfigurado(1)
-            subParametro(e(7)).setValorConfigurado(2)
+            Ventanas.SubParametro(e(7)).setValorConfigurado(2)
             f.btnConfigurarPlaca.PerformClick()
 
             ' 15 keeps bits 1 and 8 and gets bits 0 and 3.
@@ -99,7 +91,7 @@ Public Class PlacaTests
             Assert.Equal("Placa errónea. Vuelva a detectarla", v.Mensajes.Last())
             f.btnConfigurarPlaca.PerformClick()
             Assert.Equal("Placa errónea. Vuelva a detectarla", v.Mensajes.Last())
-            Assert.Equal(1.0, editores(f)(0).getValorConfigurado())
+            Assert.Equal(1.0, Ventanas.Editores(f.layoutParametros)(0).getValorConfigurado())
 
             f.bxPlacaSeleccionada.SelectedIndex = 0
             Ventanas.EscribeRegistros(407, 0)
@@ -111,7 +103,7 @@ Public Class PlacaTests
             Finally
                 Ventanas.EscribeRegistros(407, enumModos.PROGRAMACION)
             End Try
-            Assert.Equal(0.0, editores(f)(1).getValorConfigurado())
+            Assert.Equal(0.0, Ventanas.Editores(f.layoutParametros)(1).getValorConfigurado())
             Assert.Equal(77, Ventanas.LeeRegistros(10, 1)(0))
             f.Close()
         End Using

@@ -43,6 +43,16 @@ Public Class Ventanas
         Loop
     End Sub
 
+    ''' <summary>The editors of a table, in order, late-bound as the program walks them.</summary>
+    Public Shared Function Editores(ByVal layout As TableLayoutPanel) As Object()
+        Return layout.Controls.Cast(Of Object).ToArray()
+    End Function
+
+    ''' <summary>The first sub-parameter a conditional shows.</summary>
+    Public Shared Function SubParametro(ByVal condicional As formSelectCondicional) As Object
+        Return condicional.LayoutSubParametros.Controls(0)
+    End Function
+
     ''' <summary>A serial line, /dev/ttyUSB9, that nothing answers on; kill it when done.</summary>
     Public Shared Function LineaMuda() As Process
         Dim linea As Process = Process.Start("socat", "pty,raw,echo=0,link=/dev/ttyUSB9 pty,raw,echo=0,link=/tmp/lineaMuda")

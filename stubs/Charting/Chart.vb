@@ -178,22 +178,22 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             If ChartAreas.Count > 0 AndAlso ChartAreas(0).CursorX.IsUserSelectionEnabled Then arrastre = e.X
         End Sub
 
+        Private Sub selecciona(ByVal px As Integer)
+            ChartAreas(0).CursorX.SelectionStart = xDePixel(arrastre)
+            ChartAreas(0).CursorX.SelectionEnd = xDePixel(px)
+            Invalidate()
+        End Sub
+
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
             MyBase.OnMouseMove(e)
-            If arrastre >= 0 Then
-                ChartAreas(0).CursorX.SelectionStart = xDePixel(arrastre)
-                ChartAreas(0).CursorX.SelectionEnd = xDePixel(e.X)
-                Invalidate()
-            End If
+            If arrastre >= 0 Then selecciona(e.X)
         End Sub
 
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
             MyBase.OnMouseUp(e)
             If arrastre >= 0 Then
-                ChartAreas(0).CursorX.SelectionStart = xDePixel(arrastre)
-                ChartAreas(0).CursorX.SelectionEnd = xDePixel(e.X)
+                selecciona(e.X)
                 arrastre = -1
-                Invalidate()
                 RaiseEvent CursorPositionChanged(Me, New CursorEventArgs(ChartAreas(0)))
             End If
         End Sub
