@@ -28,6 +28,20 @@ Public Class MdbsRTUTests
     End Sub
 
     <Fact>
+    Public Sub UnaDireccionMayorA32767LlegaALaPlaca()
+        Dim mdb = conectado()
+        Try
+            Dim valores(0) As Short
+            mdb.comando06(40001, 123)
+            mdb.comando16(40002, New Short() {4, 5})
+            mdb.comando04(40001, valores, 3)
+            Assert.Equal(New Short() {123, 4, 5}, valores)
+        Finally
+            mdb.desconectar()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EscrituraBitCambiaUnBitYConservaLosDemas()
         Dim mdb = conectado()
         Try

@@ -503,8 +503,9 @@ Public Class MdbsRTU
 
     ''' <summary>
     ''' h receives the low byte and l the high byte. 0x1234 gives h = &amp;H34 and l = &amp;H12.
+    ''' Taken as an Integer, so a Short value and a UShort address above 32767 both fit.
     ''' </summary>
-    Private Function Int16HL(ByVal val As Short, ByRef h As Byte, ByRef l As Byte)
+    Private Function Int16HL(ByVal val As Integer, ByRef h As Byte, ByRef l As Byte)
         'uso este bloque para separar un integer de 16 byte en dos byte con el LS byte segudiod del MS byte
         h = CByte(val And &HFF) 'tomo los 8 bits menos significativos
         l = CByte((val And &HFF00) >> 8) 'tomo los 8 bits mas significativos y los paso a discreto

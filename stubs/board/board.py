@@ -29,7 +29,7 @@ parser.add_argument("--cambios", help='file polled every 0.5 s for "register=val
 args = parser.parse_args()
 
 logging.basicConfig(level=logging.ERROR)
-registros = ModbusSequentialDataBlock(0, [0] * 1000)
+registros = ModbusSequentialDataBlock(0, [0] * 65536)
 registros.setValues(404, [args.codigo * 100 + args.impreso, round(args.firmware * 100), args.modo])
 
 
