@@ -54,6 +54,8 @@ Public Class ModBusReadTests
         ' Bytes 2 to 7 of this buffer are the request of the first test.
         Dim r As Byte() = {9, 9, 1, 4, 1, &H94, 0, 3, 7}
         Assert.Equal(CUShort(&HF01B), New clsCRC16().CRC16(r, 8, 2))
+        ' Without nBytes the frame ends with its own CRC, which is left out.
+        Assert.Equal(CUShort(&HF01B), New clsCRC16().CRC16(New Byte() {1, 4, 1, &H94, 0, 3, &HF0, &H1B}))
     End Sub
 
 End Class

@@ -83,9 +83,9 @@ Public Class clsCRC16
         ' nBytes is an end position, not a count: bytes FirstByte to nBytes - 1 are covered.
         ' PackRd passes 6, so bytes 0 to 5 are hashed and the CRC goes into bytes 6 and 7.
         If nBytes = 0 Then
-            ' With nBytes 0 the range stops one short of the last element. For example, an 8-byte
-            ' array with FirstByte 0 covers 7 bytes.
-            nBytes = UBound(ByteVector) - FirstByte
+            ' With nBytes 0 the range stops before the two CRC bytes at the end. For example, an
+            ' 8-byte array with FirstByte 0 covers 6 bytes.
+            nBytes = UBound(ByteVector) - 1 - FirstByte
         Else
             nBytes -= FirstByte
         End If
