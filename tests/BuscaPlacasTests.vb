@@ -12,12 +12,15 @@ Public Class BuscaPlacasTests
     <Fact>
     Public Sub ListaLaPlacaEnModoRun()
         Using New Ventanas
+            ' A printed-board version of 50 or more does not change the code.
+            Ventanas.EscribeRegistros(405, 1260)
             Ventanas.EscribeRegistros(407, 0)
             Try
                 Dim f = buscar("/dev/ttyUSB0")
-                Assert.Equal({"Id 1: Expansión Analógica - Código: 12 - Versión Impreso: 3 - Versión Firmware: 1.53 - Modo: RUN"}, f.lstPlacas.Items.Cast(Of String))
+                Assert.Equal({"Id 1: Expansión Analógica - Código: 12 - Versión Impreso: 60 - Versión Firmware: 1.53 - Modo: RUN"}, f.lstPlacas.Items.Cast(Of String))
                 f.Close()
             Finally
+                Ventanas.EscribeRegistros(405, 1203)
                 Ventanas.EscribeRegistros(407, enumModos.PROGRAMACION)
             End Try
         End Using

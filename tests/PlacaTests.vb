@@ -37,6 +37,26 @@ Public Class PlacaTests
     End Sub
 
     <Fact>
+    Public Sub UnaVersionDeImpresoDe50OMasNoCambiaElCodigoDePlaca()
+        Using v As New Ventanas
+            Ventanas.EscribeRegistros(405, 1260)
+            Try
+                Dim f = ventanaPrincipal()
+                f.bxPlacaSeleccionada.SelectedIndex = 1
+                f.btnDetectaExpancion.PerformClick()
+                Assert.Equal(0, f.bxPlacaSeleccionada.SelectedIndex)
+                Assert.Contains("Versión Impreso: 60" & vbCr, v.Mensajes.Last())
+                f.btnLeerConfiguracion.PerformClick()
+                f.btnConfigurarPlaca.PerformClick()
+                Assert.Equal(1, v.Mensajes.Count)
+                f.Close()
+            Finally
+                Ventanas.EscribeRegistros(405, 1203)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LeerPoneLosValoresDeLaPlacaEnCadaEditor()
         Using New Ventanas
             ' 10 signed -12.5, 11 unsigned 60000, 12-13 70000 low word first, 14 combo valor 5,

@@ -50,9 +50,9 @@ Public Class ConfigurarPlaca
             x = 0
 
             MDB.comando04(405, DataOut, 1)
-            ' Register 405 holds the code times 100 plus the printed version; the Double quotient
-            ' is rounded, not truncated, into a Short, e.g. 1203 gives 12.
-            Dim codigo As Short = DataOut(0) / 100
+            ' Register 405 holds the code times 100 plus the printed version; the integer quotient
+            ' is the code, e.g. 1203 and 1260 give 12.
+            Dim codigo As Short = DataOut(0) \ 100
 
             ' Nothing is written unless the connected board matches the one selected in the
             ' editor.

@@ -60,7 +60,7 @@ Public Class DetectarPlaca
             Dim firmwareF As Double = firmware / 100
 
             MDB.comando04(405, DataOut, 1)
-            codigo = DataOut(0) / 100
+            codigo = DataOut(0) \ 100
             ' The remainder of register 405 after the code, e.g. 1203 gives code 12 and printed
             ' version 3.
             version_impreso = DataOut(0) - (codigo * 100)

@@ -42,7 +42,7 @@ Namespace ExpanSetupBuscaPlacas
                         Continue For
                     End Try
                     ' Worked out as DetectarPlaca does.
-                    Dim codigo As Short = DataOut(0) / 100
+                    Dim codigo As Short = DataOut(0) \ 100
                     Dim version_impreso As Short = DataOut(0) - (codigo * 100)
                     MDB.comando04(406, DataOut, 1)
                     Dim firmwareF As Double = DataOut(0) / 100

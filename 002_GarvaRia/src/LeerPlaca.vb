@@ -38,7 +38,7 @@ Public Class LeerPlaca
 
             Dim DataOut(0) As Short
             MDB.comando04(405, DataOut, 1)
-            Dim codigo As Short = DataOut(0) / 100
+            Dim codigo As Short = DataOut(0) \ 100
 
             ' Nothing is read unless the board code matches the selected board and the board is in
             ' programming mode.
