@@ -57,6 +57,27 @@ Public Class PlacaTests
     End Sub
 
     <Fact>
+    Public Sub LosEditoresMuestranElValorDeLaPlacaEscaladoYConSuTexto()
+        Dim contador As New formNumerico
+        contador.decimales = 2
+        contador.setMinMax(0, 1000000)
+        contador.iniciar("Contador", False, True)
+        contador.setValorPLCAsync(New Short() {4464, 1})
+        Assert.Equal(700.0, contador.getValorConfigurado())
+
+        Dim alarma As New entradaComboBooleana
+        For Each texto In {"Encendida", "Apagada"}
+            alarma.agregarElemento(texto)
+        Next
+        alarma.agregarValores("ON")
+        alarma.agregarValores("OFF")
+        alarma.setValorPLCAsync(1)
+        Assert.Equal("Encendida", alarma.txtValor.Text)
+        alarma.setValorPLCAsync(0)
+        Assert.Equal("Apagada", alarma.txtValor.Text)
+    End Sub
+
+    <Fact>
     Public Sub LeerPoneLosValoresDeLaPlacaEnCadaEditor()
         Using New Ventanas
             ' 10 signed -12.5, 11 unsigned 60000, 12-13 70000 low word first, 14 combo valor 5,

@@ -45,12 +45,11 @@ Public Class entradaComboBooleana
     'muestra el texto en la caja de texto dependiendo del valor configurado
     Public Function setValorConfigurado(ByVal newVal As Boolean)
         'comprueba en cual bit cayó un 1 lógico para escribirlo en la caja de texto
-        Dim miBitArray As New BitArray(BitConverter.GetBytes(newVal))
-        ' GetBytes gives one byte for a Boolean, so bit must be 0 to 7. Every match writes the
-        ' same text; with no match the old text stays.
+        ' Shows the element whose value matches; with several, the last one. With no match the
+        ' old text stays.
         For i = 0 To valores.Count - 1
             If valores.Item(i) = newVal Then
-                txtValor.Text = elementos.Item(miBitArray.Item(bit))
+                txtValor.Text = elementos.Item(i)
             End If
         Next
         Return Nothing
@@ -85,8 +84,8 @@ Public Class entradaComboBooleana
         If editor.edita Then
             edita = True
             ' SelectedIndex indexes valores, so valores needs an entry for every element.
-            ' Converting the Boolean gives -1 for True and 0 for False.
-            nuevoValor = valores.Item(editor.ComboBox1.SelectedIndex)
+            ' True is written as 1 and False as 0.
+            nuevoValor = If(valores.Item(editor.ComboBox1.SelectedIndex), 1, 0)
         End If
     End Sub
 

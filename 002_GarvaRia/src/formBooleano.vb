@@ -75,8 +75,11 @@ Public Class formBooleano
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' 1 for an entry that maps to True, 0 otherwise.
+    ''' </summary>
     Public Function getValorParaPlaca() As Integer
-        Return CInt(valores.Item(Me.comboComponent.SelectedIndex))
+        Return If(valores.Item(Me.comboComponent.SelectedIndex), 1, 0)
     End Function
 
     ''' <summary>

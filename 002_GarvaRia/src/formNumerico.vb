@@ -75,7 +75,7 @@ Public Class formNumerico
                 valueLow = valueLow << 16
                 Dim valueLow2 As Int32 = valorPLC(0)
                 valueLow = valueLow Or (valueLow2 And 65535)
-                Me.bxNumero.Value = valueLow
+                Me.bxNumero.Value = (valueLow / (10 ^ Me.bxNumero.DecimalPlaces))
             End If
 
         End If
