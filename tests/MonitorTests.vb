@@ -33,10 +33,15 @@ Public Class MonitorTests
         Using New Ventanas
             Ventanas.EscribeRegistros(30, 215, -40)
             Dim m = monitorAbierto()
+            m.bxParidad.SelectedItem = "Even"
+            m.bxBitParada.SelectedItem = "2"
             m.btnIniciar.PerformClick()
             m.Button4.PerformClick()
             Dim c = curva(m)
             Ventanas.Esperar(Function() c.Chart1.Series(1).Points.Count >= 2, 20)
+            ' The chosen stop bits reach the line; a pseudo-terminal keeps no parity to look at.
+            Dim stty As Process = Process.Start(New ProcessStartInfo("stty", "-F /dev/ttyUSB0 -a") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Assert.Matches("(^|\s)cstopb", stty.StandardOutput.ReadToEnd())
             Assert.Equal(21.5, c.Chart1.Series(0).Points(0).YValues(0))
             Assert.Equal(-4.0, c.Chart1.Series(1).Points(0).YValues(0))
             Assert.Equal("21.5", c.dataGridReferencias.Rows(0).Cells(3).Value)
@@ -92,6 +97,48 @@ Public Class MonitorTests
             m.btnFrenar.PerformClick()
             m.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub LasPeticionesSeAtiendenSinBloquesYUnaLecturaFallidaAvisa()
+        Using v As New Ventanas
+            Dim lectura As New LeeDatos
+            lectura.configurarModbusRTU("/dev/ttyUSB0", "9600")
+            lectura.Iniciar()
+            Dim paquete As New PaqueteDatos
+            paquete.direccionMemoria = 50
+            paquete.longitud = 1
+            paquete.valores = New List(Of Integer) From {9}
+            Dim paquetes As New List(Of PaqueteDatos) From {paquete}
+            Try
+                Dim tarea = Task.Run(Sub() lectura.EscribePaqueteDatos(paquetes))
+                Ventanas.Esperar(Function() tarea.IsCompleted, 10)
+                paquete.valores(0) = 0
+                tarea = Task.Run(Sub() lectura.LeePaqueteDatos(paquetes))
+                Ventanas.Esperar(Function() tarea.IsCompleted, 10)
+                Assert.Equal(9, paquete.valores(0))
+
+                lectura.setPLCID(5)
+                tarea = Task.Run(Sub() lectura.LeePaqueteDatos(paquetes))
+                Ventanas.Esperar(Function() tarea.IsCompleted, 20)
+                Assert.StartsWith("Ocurrio un error al intentar leer:", v.Mensajes.Last())
+            Finally
+                lectura.Frenar()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CincuentaDireccionesSeguidasLlenanUnBloqueYElUltimoNoSePierde()
+        Dim forma = Function(bloques As List(Of PaqueteDatos)) bloques.Select(Function(b) b.direccionMemoria & ":" & b.longitud)
+        Dim instantaneos As New List(Of PaqueteDatos)
+        Call New layoutParametros().generaListaPaquetes(Enumerable.Range(100, 100).ToList(), instantaneos)
+        Assert.Equal({"100:50", "150:50"}, forma(instantaneos))
+
+        Dim lectura As New LeeDatos
+        lectura.temp_generaPaquetes = Enumerable.Range(100, 100).ToList()
+        lectura.generaListaPaquetes()
+        Assert.Equal({"100:50", "150:50"}, forma(lectura.paquetesDatos))
     End Sub
 
     ''' <summary>A chart built as the Monitor builds it, with points 10 s apart from t0.</summary>

@@ -38,10 +38,10 @@ Public Class LeeDatos
     Public Sub setPLCID(ByVal id As Integer)
         modbus.setPLCID(id)
     End Sub
-    Public Sub configurarModbusRTU(ByVal puerto As String, ByVal velocidad As String)
+    Public Sub configurarModbusRTU(ByVal puerto As String, ByVal velocidad As String, Optional ByVal bitParada As String = "1", Optional ByVal paridad As String = "None")
 
-        ' Integer.Parse throws if velocidad is not numeric.
-        modbus.configurar(puerto, Integer.Parse(velocidad), 1, "None")
+        ' Integer.Parse throws if velocidad or bitParada is not numeric.
+        modbus.configurar(puerto, Integer.Parse(velocidad), Integer.Parse(bitParada), paridad)
 
     End Sub
 
@@ -70,6 +70,21 @@ Public Class LeeDatos
         While _continuar
             Try
 
+                ' Si el buffer leePaqueteDatos contiene información
+                ' La funcion leePaqueteDatos se encarga de inicializarlo y esperar a que se llene
+                ' Served once per pass, before the blocks, so a request is answered even when there
+                ' are no blocks to read.
+
+                If leePaqueteDatosBool = True Then
+                    leePaquetesTemporales()
+                    leePaqueteDatosBool = False
+                End If
+
+                If escribePaqueteDatosBool = True Then
+                    escribePaquetesTemporales()
+                    escribePaqueteDatosBool = False
+                End If
+
                 For x = 0 To paquetesDatos.Count - 1
 
                     Dim comandoTemp As New PaqueteDatos
@@ -81,19 +96,6 @@ Public Class LeeDatos
                     ' estado becomes True only after comando04 returns, so a block whose read
                     ' failed is stored with estado False and its old values.
                     comandoTemp.estado = False
-
-                    ' Si el buffer leePaqueteDatos contiene información
-                    ' La funcion leePaqueteDatos se encarga de inicializarlo y esperar a que se llene
-
-                    If leePaqueteDatosBool = True Then
-                        leePaquetesTemporales()
-                        leePaqueteDatosBool = False
-                    End If
-
-                    If escribePaqueteDatosBool = True Then
-                        escribePaquetesTemporales()
-                        escribePaqueteDatosBool = False
-                    End If
 
                     Try
 
@@ -143,21 +145,27 @@ Public Class LeeDatos
     Private Sub leePaquetesTemporales()
 
         'Se encarga de hacer las petiones de un paquete de datos que se halla cargado en la varible paquetes
-        For Each paq As PaqueteDatos In paquetesLecturaTemporal
+        ' A failed read is reported here, as a failed write is, so the request still ends.
+        Try
 
-            Dim datosTemp(0) As Short
+            For Each paq As PaqueteDatos In paquetesLecturaTemporal
 
-            modbus.comando04(paq.direccionMemoria, datosTemp, paq.longitud)
+                Dim datosTemp(0) As Short
 
-            'En la medida de lo posible llena la variable paquetes(x)
-            For z = 0 To (paq.longitud - 1)
+                modbus.comando04(paq.direccionMemoria, datosTemp, paq.longitud)
 
-                ' valores must already hold at least longitud entries.
-                paq.valores(z) = datosTemp(z)
+                'En la medida de lo posible llena la variable paquetes(x)
+                For z = 0 To (paq.longitud - 1)
+
+                    ' valores must already hold at least longitud entries.
+                    paq.valores(z) = datosTemp(z)
+
+                Next
 
             Next
-
-        Next
+        Catch ex As Exception
+            MsgBox("Ocurrio un error al intentar leer:" & ex.Message)
+        End Try
 
 
     End Sub
@@ -376,8 +384,10 @@ Public Class LeeDatos
         For Each lal As Integer In temp_generaPaquetes
             'Aqui llenamos las variables
             'Desfase por la derecha
+            ' A full block starts a new one; the reset value matches neither an address nor the
+            ' -1 sentinel, so the sentinel still flushes the last block.
             If varnumero >= (vars + 1) Then
-                temp = -1
+                temp = Integer.MinValue
                 varnumero = 1
             End If
 

@@ -60,8 +60,9 @@ Public Class Monitor
     Private Sub btnIniciar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIniciar.Click
         'Iniciar Modbus
         lecturaDatos.setPLCID(Me.bxIdModbus.Value)
-        ' The connection is configured before Iniciar; only the port and speed are passed here.
-        lecturaDatos.configurarModbusRTU(Me.bxPuerto.SelectedItem, Me.bxVelocidad.SelectedItem)
+        ' The connection is configured before Iniciar with the chosen port, speed, stop bits and
+        ' parity.
+        lecturaDatos.configurarModbusRTU(Me.bxPuerto.SelectedItem, Me.bxVelocidad.SelectedItem, Me.bxBitParada.SelectedItem, Me.bxParidad.SelectedItem)
 
         lecturaDatos.setLayoutValoresInstantaneos(Me.layoutParametros.layoutValoresInstantaneos)
         lecturaDatos.setLayoutGraficas(Me.layoutGraficasHistoricas)

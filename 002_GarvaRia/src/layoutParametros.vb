@@ -227,10 +227,11 @@ Public Class layoutParametros
         Dim registros As Integer = 0
         Dim longActual As Integer = 1
         For Each dirvalor As Integer In tempPack
-            ' longActual reaches 51 after 50 registers. Resetting addressBase forces the next
-            ' address into a new block even if it is consecutive.
+            ' longActual reaches 51 after 50 registers. Resetting addressBase to a value that
+            ' neither an address nor the -1 matches forces the next address into a new block even
+            ' if it is consecutive.
             If longActual >= numPacMaxVal + 1 Then
-                addressBase = -1
+                addressBase = Integer.MinValue
                 longActual = 1
             End If
             If dirvalor = addressBase Then
