@@ -141,6 +141,40 @@ Public Class MonitorTests
         Assert.Equal({"100:50", "150:50"}, forma(lectura.paquetesDatos))
     End Sub
 
+    <Fact>
+    Public Sub CargarLaVistaOtraVezNoDuplicaLasGraficas()
+        Using New Ventanas
+            Dim proc As New procesoArchivosMonitor
+            proc.pathConfActual = "expansion_analogica.xml"
+            Dim valores As New TableLayoutPanel
+            Dim graficas As New TableLayoutPanel
+            proc.cargaComponentes(valores, graficas)
+            Dim cantidad As Integer = graficas.Controls.Count
+            proc.cargaComponentes(valores, graficas)
+            Assert.Equal(cantidad, graficas.Controls.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnErrorQueSeRepiteMuestraUnSoloMensajeALaVez()
+        Dim valores As New TableLayoutPanel
+        Dim entrada As New entradaNumerica
+        entrada.direccionMemoria = 20
+        valores.Controls.Add(entrada)
+        Dim actualiza As New ActualizaDatosLayout
+        actualiza.setLayoutValoresInstantaneos(valores)
+        ' A reader with no blocks, so the address is never found.
+        actualiza.setProlec(New LeeDatos)
+        actualiza.Iniciar()
+        pausa(3)
+        Dim abiertos As Integer = Application.OpenForms.Cast(Of Form).Count(Function(f) f.GetType().Name = "MessageBoxForm")
+        actualiza.Frenar()
+        Using New Ventanas
+            Ventanas.Esperar(Function() Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm"), 10)
+        End Using
+        Assert.Equal(1, abiertos)
+    End Sub
+
     ''' <summary>A chart built as the Monitor builds it, with points 10 s apart from t0.</summary>
     Private Shared Function curvaConPuntos(ByVal t0 As Date) As CurvaValor
         Dim c As New CurvaValor
@@ -168,6 +202,17 @@ Public Class MonitorTests
         Assert.Equal({"Tiempo;Temperatura 1;Temperatura 2",
                       t0.ToString() & ";10;1", t0.AddSeconds(10).ToString() & ";20;2",
                       t0.AddSeconds(20).ToString() & ";30;3", t0.AddSeconds(30).ToString() & ";25;4"}, File.ReadAllLines(archivo))
+
+        ' A series with fewer points, as after its Graf box was unchecked, leaves its field empty,
+        ' whichever series it is.
+        Dim c = curvaConPuntos(t0)
+        c.Chart1.Series(1).Points.RemoveAt(3)
+        c.guardaCSV(archivo)
+        Assert.Equal(t0.AddSeconds(30).ToString() & ";25;", File.ReadAllLines(archivo).Last())
+        c.Chart1.Series(0).Points.RemoveAt(3)
+        c.Chart1.Series(0).Points.RemoveAt(2)
+        c.guardaCSV(archivo)
+        Assert.Equal(t0.AddSeconds(20).ToString() & ";;3", File.ReadAllLines(archivo).Last())
     End Sub
 
     <Fact>
@@ -188,6 +233,14 @@ Public Class MonitorTests
         Assert.Equal(FormatNumber(10), c.dataGridReferencias.Rows(0).Cells(5).Value)
         Assert.Equal(FormatNumber(1.5), c.dataGridReferencias.Rows(1).Cells(4).Value)
         Assert.Equal(FormatNumber(1), c.dataGridReferencias.Rows(1).Cells(5).Value)
+
+        ' A selection that starts before the first point has no value to interpolate there.
+        area.CursorX.SelectionStart = t0.AddSeconds(-5).ToOADate()
+        area.CursorX.SelectionEnd = t0.AddSeconds(25).ToOADate()
+        GetType(CurvaValor).GetMethod("chartCursorPositionChanging", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {c.Chart1, New CursorEventArgs(area)})
+        Assert.Equal(t0.AddSeconds(-5).ToString(), c.lblMainCursorPosition.Text)
+        Assert.Equal(FormatNumber(0), c.dataGridReferencias.Rows(0).Cells(4).Value)
+        Assert.Equal(FormatNumber(20), c.dataGridReferencias.Rows(0).Cells(5).Value)
     End Sub
 
 End Class

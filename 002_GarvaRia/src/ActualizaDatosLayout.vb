@@ -69,13 +69,17 @@ Public Class ActualizaDatosLayout
     End Sub
     ''' <summary>
     ''' Any exception in a pass, such as an empty valores list read at Item(0), ends that pass and
-    ''' shows a message. The next tick starts again from the first control.
+    ''' shows a message. The fast loop waits while the message is open, so one shows at a time,
+    ''' and then goes on unless Frenar ran meanwhile. The next tick starts again from the first
+    ''' control.
     ''' </summary>
     Sub proc_leo() Handles procActualizaRapido.Elapsed
         Try
             actualizaLayout(layoutValInstantanos)
         Catch ex As Exception
+            Me.procActualizaRapido.Stop()
             MsgBox("Error Actualizando datos: " & ex.Message)
+            If Me.procActualizaRapido.AutoReset Then Me.procActualizaRapido.Start()
         End Try
     End Sub
     Private Sub actualizaLayout(ByVal lay As TableLayoutPanel)

@@ -139,30 +139,34 @@ Public Class CurvaValor
         archivoSalida = System.IO.File.Create(archivo)
         ' Encoding.Default is the system ANSI code page, and fields are separated by ';'.
         escritor = New System.IO.StreamWriter(archivoSalida, System.Text.Encoding.Default)
-        Dim tempStr = "Tiempo"
-        For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
-            tempStr &= ";" & mySerie.Name
-        Next
-        escritor.WriteLine(tempStr)
-
-        Dim indice As Integer = 0
-        ' Rows follow series 0. Every other series is read at the same index, so points are
-        ' paired by position, not by time, and each series needs at least as many points as
-        ' series 0.
-        For Each punto As DataVisualization.Charting.DataPoint In Chart1.Series(0).Points
-
-            Dim temp As String = ""
-            Dim f As Date = Date.FromOADate(punto.XValue)
-            Dim y = f.ToString
-            temp = y
+        Try
+            Dim tempStr = "Tiempo"
             For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
-                Dim str1 As String = mySerie.Points(indice).YValues(0).ToString
-                temp &= ";" & str1
+                tempStr &= ";" & mySerie.Name
             Next
-            indice += 1
-            escritor.WriteLine(temp)
-        Next
-        escritor.Close()
+            escritor.WriteLine(tempStr)
+
+            Dim indice As Integer = 0
+            ' Rows follow the series with the most points. Every other series is read at the same
+            ' index, so points are paired by position, not by time; a series with fewer points
+            ' leaves its field empty in the last rows.
+            For Each punto As DataVisualization.Charting.DataPoint In Chart1.Series.OrderByDescending(Function(s) s.Points.Count).First().Points
+
+                Dim temp As String = ""
+                Dim f As Date = Date.FromOADate(punto.XValue)
+                Dim y = f.ToString
+                temp = y
+                For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
+                    Dim str1 As String = ""
+                    If indice < mySerie.Points.Count Then str1 = mySerie.Points(indice).YValues(0).ToString
+                    temp &= ";" & str1
+                Next
+                indice += 1
+                escritor.WriteLine(temp)
+            Next
+        Finally
+            escritor.Close()
+        End Try
 
     End Sub
 
@@ -197,10 +201,9 @@ Public Class CurvaValor
                         If valorExtremoIzq = False Then
                             ' Interpolates between the last point at or before selStart and the
                             ' first point after it; valorExtremoIzq keeps only that first
-                            ' crossing. If the first point already lies past selStart, index -1
-                            ' throws and the catch clears the labels. If no point lies past
-                            ' selStart, Prom stays 0.
-                            Prom = InterpolacionLineal(Chart1.Series(series).Points(puntoIndex - 1), Chart1.Series(series).Points(puntoIndex + 1 - 1), selStart)
+                            ' crossing. If the first point already lies past selStart, or no
+                            ' point lies past it, there is nothing to interpolate and Prom stays 0.
+                            If puntoIndex > 0 Then Prom = InterpolacionLineal(Chart1.Series(series).Points(puntoIndex - 1), Chart1.Series(series).Points(puntoIndex + 1 - 1), selStart)
                             valorExtremoIzq = True
                         End If
                     End If

@@ -83,4 +83,7 @@ Public Class bufferStatus
     Private Sub bufferStatus_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
     End Sub
+    Private Sub bufferStatus_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Frenar()
+    End Sub
 End Class

@@ -16,6 +16,7 @@ Public Class procesoArchivosMonitor
 
     Public Sub cargaComponentes(ByRef layout As TableLayoutPanel, ByRef layoutGraficas As TableLayoutPanel)
         layout.Controls.Clear()
+        layoutGraficas.Controls.Clear()
         Dim xmlDoc As XmlDocument
         xmlDoc = New XmlDocument
         ' Stops the load from fetching external DTDs or entities that the file refers to.
