@@ -1,4 +1,3 @@
-Imports CommunicacionModbusRTU.clsCRC16
 Imports System.Text
 Imports System.IO.Ports
 Imports System.Windows.Forms

@@ -1,4 +1,3 @@
-Imports GarvaRiaEditor
 Public Class ActualizaDatosLayout
     ''' <summary>
     ''' System.Timers.Timer raises Elapsed on a thread-pool thread, not the UI thread. Control

@@ -1,4 +1,3 @@
-Imports ExpanSetupEditor
 Imports CommunicacionModbusRTU
 Imports System.IO.Ports
 

@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports GarvaRiaEditor
 Imports System.IO
 Imports System.Xml
 
