@@ -78,7 +78,7 @@ Public Class DetectarPlaca
             MDB.comando04(407, DataOut2, 1)
 
             ' Any other mode value is reported as RUN.
-            If DataOut2(0) = 23228 Then
+            If DataOut2(0) = enumModos.PROGRAMACION Then
                 modo = Chr(13) + modo + "PROGRAMACION"
             Else
                 modo = Chr(13) + modo + "RUN"
