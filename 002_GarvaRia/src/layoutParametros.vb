@@ -133,20 +133,16 @@ Public Class layoutParametros
     Public Sub actualizaPaquetes(ByRef layout As TableLayoutPanel, ByRef paqs As List(Of PaqueteDatos))
         For Each obj In layout.Controls
             If obj.GetType() = GetType(formSelectCondicional) Then
-                obj = DirectCast(obj, formSelectCondicional)
                 actualizaPaqs(paqs, obj.direccionMemoria, obj.getValorParaPlaca)
                 actualizaPaquetes(DirectCast(obj, formSelectCondicional).LayoutSubParametros, paqs)
             End If
             If obj.GetType() = GetType(formNumerico) Then
-                obj = DirectCast(obj, formNumerico)
                 actualizaPaqs(paqs, obj.direccionMemoria, obj.getValorParaPlaca)
             End If
             If obj.GetType() = GetType(formSelect) Then
-                obj = DirectCast(obj, formSelect)
                 actualizaPaqs(paqs, obj.direccionMemoria, obj.getValorParaPlaca)
             End If
             If obj.GetType() = GetType(formBooleano) Then
-                obj = DirectCast(obj, formBooleano)
                 Dim valcap As Integer = obj.getValorParaPlacaEntero
                 actualizaPaqs(paqs, obj.direccionMemoria, obj.getValorParaPlacaEntero, True)
             End If
@@ -188,7 +184,6 @@ Public Class layoutParametros
     End Sub
     Public Sub procesaObjetoParaLeer(ByRef valtemps As List(Of Integer), ByRef Control As Object)
         If Control.GetType() = GetType(formSelectCondicional) Then
-            Control = DirectCast(Control, formSelectCondicional)
             valtemps.Add(Control.direccionMemoria)
             Dim a
             ' Collects the addresses of every subgroup of a conditional select, not just the one
@@ -201,15 +196,12 @@ Public Class layoutParametros
             Next
         End If
         If Control.GetType() = GetType(formNumerico) Then
-            Control = DirectCast(Control, formNumerico)
             valtemps.Add(Control.direccionMemoria)
         End If
         If Control.GetType() = GetType(formSelect) Then
-            Control = DirectCast(Control, formSelect)
             valtemps.Add(Control.direccionMemoria)
         End If
         If Control.GetType() = GetType(formBooleano) Then
-            Control = DirectCast(Control, formBooleano)
             valtemps.Add(Control.direccionMemoria)
         End If
     End Sub

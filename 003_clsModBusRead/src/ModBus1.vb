@@ -181,7 +181,7 @@ Public Class ModBus1
             BV(2) = 0
             BV(3) = 0
             BV(4) = 0
-            BV(5) = CType(6, Byte)
+            BV(5) = 6
         Else
             ' This runs only after the Select Case, which sets the function code and rewrites
             ' bytes 2 to 4 for device identification.
@@ -268,9 +268,9 @@ Public Class ModBus1
                     ' Registers arrive high byte first. Swapping the bytes lets BitConverter read
                     ' them on a little-endian host, e.g. &H01, &H02 gives 258 and &HFF, &HFF gives
                     ' -1.
-                    Ext(0) = CType(R(St + 4 + i), Byte)
-                    Ext(1) = CType(R(St + 3 + i), Byte)
-                    LC.Recibido(j) = CType(BitConverter.ToInt16(Ext, 0), Int16)
+                    Ext(0) = R(St + 4 + i)
+                    Ext(1) = R(St + 3 + i)
+                    LC.Recibido(j) = BitConverter.ToInt16(Ext, 0)
                     j += 1
                 Next i
             Case &H6S

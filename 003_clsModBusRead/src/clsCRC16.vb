@@ -97,7 +97,7 @@ Public Class clsCRC16
             ' halves.
             uIndex = uchCRCHi Xor ByteVector(LoopIndex)
             LoopIndex += 1
-            uchCRCHi = CType(uchCRCLo Xor auchCRCHi(uIndex), Byte)
+            uchCRCHi = uchCRCLo Xor auchCRCHi(uIndex)
             uchCRCLo = auchCRCLo(uIndex)
 
         Loop
@@ -105,7 +105,7 @@ Public Class clsCRC16
 
         ' The high half is the byte sent first on the line, so callers put CRC >> 8 before CRC And
         ' &HFF.
-        Return (CType(Convert.ToUInt16(uchCRCHi) << 8, UInt16)) Or (CType(uchCRCLo, UInt16))
+        Return (Convert.ToUInt16(uchCRCHi) << 8) Or uchCRCLo
 
     End Function
 
