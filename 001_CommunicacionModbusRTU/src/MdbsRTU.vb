@@ -141,7 +141,6 @@ Public Class MdbsRTU
         ' The caller must pass rx as a one-element array; it grows by one byte per read. A reply
         ' ends when no byte arrives for readTimeOut ms, so every exchange lasts at least that long
         ' after the last byte.
-        Dim i As Integer = 0
         Try
 
             If COM.IsOpen Then
@@ -159,7 +158,6 @@ Public Class MdbsRTU
                     ' leaves one trailing zero byte in rx. The length checks in comando04 and
                     ' comando03 count it.
                     ReDim Preserve rx(rx.Length)
-                    i = i + 1
                     rx(rx.Length - 1) = COM.ReadByte() 'espera a que llegue el siguiente y si no llega dispara el error time out
 
                 Loop
@@ -179,8 +177,6 @@ Public Class MdbsRTU
                 Throw New Exception("Error en la respuesta")
             End If
         End Try
-
-        i = i 'Dejar aqui para poder usar el debugger y poder ver la cantidad de veces que lee del buffer
 
     End Sub
     'como la funcion utilizada para hablar con el puerto serie (writeadta) no me respeta la interfaz de dialogo de un protocolo RS485, hay que hacer que me quite el eco que genera la salida de mensajes por el BUS (no hay lecturas disponibles)
@@ -376,7 +372,7 @@ Public Class MdbsRTU
             ' echo followed by the reply.
             Dim longi As Integer = 6 + cantidad * 2
             If rx.Length > longi Then corrijoEco(tx, rx)
-            If rx.Length < (6 + cantidad * 2) Then Throw New Exception("longitud RX corta")
+            If rx.Length < longi Then Throw New Exception("longitud RX corta")
 
             ReDim val(cantidad - 1)
             Dim idx As Integer = 0
@@ -435,7 +431,7 @@ Public Class MdbsRTU
 
             Dim longi As Integer = 6 + cantidad * 2
             If rx.Length > longi Then corrijoEco(tx, rx)
-            If rx.Length < (6 + cantidad * 2) Then Throw New Exception("longitud RX corta")
+            If rx.Length < longi Then Throw New Exception("longitud RX corta")
 
             ReDim val(cantidad - 1)
             Dim idx As Integer = 0

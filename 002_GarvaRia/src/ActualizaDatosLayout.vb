@@ -54,10 +54,9 @@ Public Class ActualizaDatosLayout
         ' Every control in layoutGraficas is converted to CurvaValor, so any other control type
         ' placed there makes the loop throw.
         For Each grafico As CurvaValor In Me.layoutGraficas.Controls
-            Dim paq As New PaqueteDatos
             ' One value is requested per chart series. Value N of the packet goes to series N,
             ' together with the packet status.
-            paq = procLec.buscaDireccion(grafico.direccionMemoria, grafico.Chart1.Series.Count)
+            Dim paq As PaqueteDatos = procLec.buscaDireccion(grafico.direccionMemoria, grafico.Chart1.Series.Count)
             Dim cont As Integer = 0
             For Each val As Integer In paq.valores
                 grafico.setValorPLCAsync(cont, val, paq.estado)
@@ -88,17 +87,14 @@ Public Class ActualizaDatosLayout
         For Each ctrl As Object In lay.Controls
             'logica para visualizaciones numericas
             If ctrl.GetType() Is GetType(visualizacionNumerica) Then
-                Dim paquete As New PaqueteDatos
-                paquete = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
+                Dim paquete As PaqueteDatos = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
                 ctrl.setValorPLCAsync(paquete.valores.Item(0))
             End If
             'Logica para los cuadros de texto(entradas numericas)
             If ctrl.GetType() Is GetType(entradaNumerica) Then
-                Dim paquete As New PaqueteDatos
-                paquete = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
+                Dim paquete As PaqueteDatos = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
                 ctrl.setValorPLCAsync(paquete.valores.Item(0))
-                Dim entrada As New entradaNumerica
-                entrada = ctrl
+                Dim entrada As entradaNumerica = ctrl
                 'Logica Para editar salidas paraEDITAR SALIDAS
                 If entrada.edita = True Then
                     Dim paqEscritura As New PaqueteDatos
@@ -112,11 +108,9 @@ Public Class ActualizaDatosLayout
             End If
             'Logica para los combos de texto(entradas numericas)
             If ctrl.GetType() Is GetType(entradaCombo) Then
-                Dim paquete As New PaqueteDatos
-                paquete = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
+                Dim paquete As PaqueteDatos = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
                 ctrl.setValorPLCAsync(paquete.valores.Item(0))
-                Dim entrada As New entradaCombo
-                entrada = ctrl
+                Dim entrada As entradaCombo = ctrl
                 'Logica Para editar salidas paraEDITAR SALIDAS
                 If entrada.edita = True Then
                     Dim paqEscritura As New PaqueteDatos
@@ -131,11 +125,9 @@ Public Class ActualizaDatosLayout
             'Logica para entradaComboBooleana
 
             If ctrl.GetType() Is GetType(entradaComboBooleana) Then
-                Dim paquete As New PaqueteDatos
-                paquete = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
+                Dim paquete As PaqueteDatos = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
                 ctrl.setValorPLCAsync(paquete.valores.Item(0))
-                Dim entrada As New entradaComboBooleana
-                entrada = ctrl
+                Dim entrada As entradaComboBooleana = ctrl
                 'Logica Para editar salidas paraEDITAR SALIDAS
                 If entrada.edita = True Then
                     Dim paqEscritura As New PaqueteDatos
@@ -150,12 +142,9 @@ Public Class ActualizaDatosLayout
 
             'Logica para los combos de texto(entradas numericas)
             If ctrl.GetType() Is GetType(entradaComboCondicional) Then
-                Dim paquete As New PaqueteDatos
-
-                paquete = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
+                Dim paquete As PaqueteDatos = procLec.buscaDireccion(ctrl.direccionMemoria, 1)
                 ctrl.setValorPLCAsync(paquete.valores.Item(0))
-                Dim entrada As New entradaComboCondicional
-                entrada = ctrl
+                Dim entrada As entradaComboCondicional = ctrl
                 'Logica Para editar salidas paraEDITAR SALIDAS
                 If entrada.edita = True Then
                     Dim paqEscritura As New PaqueteDatos

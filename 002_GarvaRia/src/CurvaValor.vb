@@ -122,23 +122,18 @@ Public Class CurvaValor
     'Exporta los datos de la gráfica a un archivo separado por ';'
     Private Sub btnGuardarCSV_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGuardarCSV.Click
 
-        Dim checkFileType As Boolean
         Dim saveFileDialog1 As New SaveFileDialog()
         saveFileDialog1.Filter = "Archivo separado por comas (*.csv)|*.csv"
-        checkFileType = (saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK)
 
-        If checkFileType Then guardaCSV(saveFileDialog1.FileName)
+        If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then guardaCSV(saveFileDialog1.FileName)
 
     End Sub
 
     Public Sub guardaCSV(ByVal archivo As String)
 
-        Dim archivoSalida As Stream = Nothing
-        Dim escritor As StreamWriter = Nothing
-
-        archivoSalida = System.IO.File.Create(archivo)
+        Dim archivoSalida As Stream = System.IO.File.Create(archivo)
         ' Encoding.Default is the system ANSI code page, and fields are separated by ';'.
-        escritor = New System.IO.StreamWriter(archivoSalida, System.Text.Encoding.Default)
+        Dim escritor As New System.IO.StreamWriter(archivoSalida, System.Text.Encoding.Default)
         Try
             Dim tempStr = "Tiempo"
             For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
@@ -152,10 +147,7 @@ Public Class CurvaValor
             ' leaves its field empty in the last rows.
             For Each punto As DataVisualization.Charting.DataPoint In Chart1.Series.OrderByDescending(Function(s) s.Points.Count).First().Points
 
-                Dim temp As String = ""
-                Dim f As Date = Date.FromOADate(punto.XValue)
-                Dim y = f.ToString
-                temp = y
+                Dim temp As String = Date.FromOADate(punto.XValue).ToString
                 For Each mySerie As DataVisualization.Charting.Series In Chart1.Series
                     Dim str1 As String = ""
                     If indice < mySerie.Points.Count Then str1 = mySerie.Points(indice).YValues(0).ToString
@@ -177,9 +169,6 @@ Public Class CurvaValor
         Try
             selStart = e.ChartArea.CursorX.SelectionStart
             selEnd = e.ChartArea.CursorX.SelectionEnd
-            Dim temp As Double = selStart
-            selStart = selEnd
-            selEnd = temp
 
             ' Puts selStart before selEnd whichever way the user dragged.
             If selStart > selEnd Then
@@ -234,12 +223,6 @@ Public Class CurvaValor
                 dataGridReferencias.Rows(series).Cells(4).Value = FormatNumber(Prom)
                 dataGridReferencias.Rows(series).Cells(5).Value = FormatNumber(min - max)
             Next
-
-            If selStart > selEnd Then
-                Dim tem As Double = selEnd
-                selEnd = selStart
-                selStart = tem
-            End If
 
             'Obtiene las formas legibles de fecha
             Dim dateStart = Date.FromOADate(selStart)

@@ -87,9 +87,7 @@ Public Class LeeDatos
 
                 For x = 0 To paquetesDatos.Count - 1
 
-                    Dim comandoTemp As New PaqueteDatos
-
-                    comandoTemp = paquetesDatos(x)
+                    Dim comandoTemp As PaqueteDatos = paquetesDatos(x)
 
                     Dim tempStr(0) As Short
 
@@ -370,8 +368,6 @@ Public Class LeeDatos
         Dim temp As Integer = -1
 
         Dim varTemp As New PaqueteDatos
-
-        Dim contador As Integer = 0
 
         ' The -1 sentinel makes the last run of addresses get flushed into paquetesDatos; it stays
         ' in temp_generaPaquetes afterwards.

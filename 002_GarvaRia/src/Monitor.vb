@@ -151,11 +151,9 @@ Public Class Monitor
     Private Sub procesoRefrescar()
         ' Runs off the UI thread, between the setAguardeAsync(True) and setAguardeAsync(False)
         ' calls.
-        Dim pDatosPantalla As New List(Of PaqueteDatos)
-        pDatosPantalla = Me.layoutParametros.getPaquetesDatos()
+        Dim pDatosPantalla As List(Of PaqueteDatos) = Me.layoutParametros.getPaquetesDatos()
 
-        Dim pDatosDevolver As New List(Of PaqueteDatos)
-        pDatosDevolver = lecturaDatos.LeePaqueteDatos(pDatosPantalla)
+        Dim pDatosDevolver As List(Of PaqueteDatos) = lecturaDatos.LeePaqueteDatos(pDatosPantalla)
 
         Me.layoutParametros.cargaListaPaquetesEnInterfaz(pDatosDevolver)
 
@@ -172,8 +170,7 @@ Public Class Monitor
 
     '   - Hilo de escritura
     Private Sub procesoEscritura()
-        Dim pLeer As New List(Of PaqueteDatos)
-        pLeer = Me.layoutParametros.getPaquetesDatos()
+        Dim pLeer As List(Of PaqueteDatos) = Me.layoutParametros.getPaquetesDatos()
         ' The values typed in the layout are copied into the packets before they are written.
         Me.layoutParametros.cargaInterfazEnListaPaquetes(pLeer)
 

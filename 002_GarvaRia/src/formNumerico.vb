@@ -43,8 +43,7 @@ Public Class formNumerico
     Public Function getValorParaPlaca() As Int32
         If Not is32bits Then
             Dim aux As Int32 = Me.bxNumero.Value * (10 ^ Me.bxNumero.DecimalPlaces)
-            Dim lowBytes As Int32 = aux And 65535
-            Return lowBytes
+            Return aux And 65535
         Else
             Dim aux As Int32 = Me.bxNumero.Value * (10 ^ Me.bxNumero.DecimalPlaces)
             Return aux

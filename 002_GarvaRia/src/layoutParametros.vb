@@ -86,7 +86,6 @@ Public Class layoutParametros
             End If
             If obj.GetType() = GetType(formBooleano) Then
                 Dim booleano As formBooleano = DirectCast(obj, formBooleano)
-                Dim valcap As Integer = buscaDireccion(booleano.direccionMemoria, 1).valores(0)
                 booleano.setValorPLCEnteroAsync(buscaDireccion(booleano.direccionMemoria, 1).valores(0))
             End If
         Next obj
@@ -143,7 +142,6 @@ Public Class layoutParametros
                 actualizaPaqs(paqs, obj.direccionMemoria, obj.getValorParaPlaca)
             End If
             If obj.GetType() = GetType(formBooleano) Then
-                Dim valcap As Integer = obj.getValorParaPlacaEntero
                 actualizaPaqs(paqs, obj.direccionMemoria, obj.getValorParaPlacaEntero, True)
             End If
 

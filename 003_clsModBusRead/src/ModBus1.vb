@@ -100,10 +100,7 @@ Public Class ModBus1
                             ByVal Areas As AreasModBus, _
                             ByVal Protocolo As e_Protocolo) As Byte()
 
-        Dim BV() As Byte
-        BV = PackRd(ID, Direc, Cant, Areas, Protocolo)
-
-        Return BV
+        Return PackRd(ID, Direc, Cant, Areas, Protocolo)
 
     End Function
 
@@ -114,10 +111,7 @@ Public Class ModBus1
                             ByVal SubId As UInt16, _
                             ByVal RtuEth As e_Protocolo) As Byte()
 
-        Dim BV() As Byte
-        BV = PackRd(ID, SubId, 0, AreasModBus.DeviceIdent, RtuEth)
-
-        Return BV
+        Return PackRd(ID, SubId, 0, AreasModBus.DeviceIdent, RtuEth)
 
     End Function
 
