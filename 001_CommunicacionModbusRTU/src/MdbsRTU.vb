@@ -223,18 +223,17 @@ Public Class MdbsRTU
             Dim rx(), tx() As Byte
             ReDim tx(5)
 
-            Int16HL(PLCID, h, l) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to longword select from PLC)
+            Int16HL(PLCID, l, h) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to longword select from PLC)
             ' Only the low byte of PLCID goes out as the slave address, so 257 is sent as 1.
-            tx(0) = h
+            tx(0) = l
             tx(1) = &H6
-            ' Int16HL returns the high byte in l, so the address and the value travel high byte
-            ' first.
-            Int16HL(dir, h, l) 'separo la dirección a enviar
-            tx(2) = l
-            tx(3) = h
-            Int16HL(val, h, l) 'separo el valor a enviar
-            tx(4) = l
-            tx(5) = h
+            ' The address and the value travel high byte first.
+            Int16HL(dir, l, h) 'separo la dirección a enviar
+            tx(2) = h
+            tx(3) = l
+            Int16HL(val, l, h) 'separo el valor a enviar
+            tx(4) = h
+            tx(5) = l
 
             CRC.agregaCRC(tx)
 
@@ -282,24 +281,24 @@ Public Class MdbsRTU
             ' Sized for 7 + 2n bytes: slave, function, address (2), count (2), byte count, then
             ' the data. For three values that is tx(12), 13 bytes.
             ReDim tx(6 + val.Count * 2) '6 bytes de la trama + la cant de shorts x 2 + CRC (2 bytes)
-            Int16HL(PLCID, h, l) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to word select from PLC)
-            tx(0) = h
+            Int16HL(PLCID, l, h) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to word select from PLC)
+            tx(0) = l
             tx(1) = &H10
-            Int16HL(dir, h, l) 'separo la longitud de valores en h y l
-            tx(2) = l
-            tx(3) = h
-            Int16HL(val.Count, h, l) 'separo la longitud de valores en h y l
-            tx(4) = l
-            tx(5) = h
-            Int16HL(val.Count * 2, h, l) 'cantidad de bytes a seguir x 2
-            tx(6) = h
+            Int16HL(dir, l, h) 'separo la longitud de valores en h y l
+            tx(2) = h
+            tx(3) = l
+            Int16HL(val.Count, l, h) 'separo la longitud de valores en h y l
+            tx(4) = h
+            tx(5) = l
+            Int16HL(val.Count * 2, l, h) 'cantidad de bytes a seguir x 2
+            tx(6) = l
 
             ' Data starts at tx(7), two bytes per value, high byte first. Value 0 goes to tx(7)
             ' and tx(8).
             For i As Integer = 0 To val.Count - 1
-                Int16HL(val(i), h, l)
-                tx(6 + i * 2 + 1) = l
-                tx(6 + i * 2 + 2) = h
+                Int16HL(val(i), l, h)
+                tx(6 + i * 2 + 1) = h
+                tx(6 + i * 2 + 2) = l
             Next
 
             CRC.agregaCRC(tx)
@@ -350,16 +349,16 @@ Public Class MdbsRTU
             Dim tx() As Byte
             ReDim tx(5)
             'Formamos la trama a enviar
-            Int16HL(PLCID, h, l) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to word select from PLC)
-            tx(0) = h
+            Int16HL(PLCID, l, h) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to word select from PLC)
+            tx(0) = l
             tx(1) = &H4
 
-            Int16HL(dir, h, l) 'separo la longitud de valores en h y l
-            tx(2) = l
-            tx(3) = h
-            Int16HL(cantidad, h, l) 'separo la longitud de valores en h y l
-            tx(4) = l
-            tx(5) = h
+            Int16HL(dir, l, h) 'separo la longitud de valores en h y l
+            tx(2) = h
+            tx(3) = l
+            Int16HL(cantidad, l, h) 'separo la longitud de valores en h y l
+            tx(4) = h
+            tx(5) = l
 
             CRC.agregaCRC(tx)
 
@@ -412,16 +411,16 @@ Public Class MdbsRTU
 
             Dim tx() As Byte
             ReDim tx(5)
-            Int16HL(PLCID, h, l) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to word select from PLC)
-            tx(0) = h
+            Int16HL(PLCID, l, h) 'tomo la veriable y la separo en sus bytes alto y bajo(l y h related to word select from PLC)
+            tx(0) = l
             tx(1) = &H3
 
-            Int16HL(dir, h, l) 'separo la longitud de valores en h y l
-            tx(2) = l
-            tx(3) = h
-            Int16HL(cantidad, h, l) 'separo la longitud de valores en h y l
-            tx(4) = l
-            tx(5) = h
+            Int16HL(dir, l, h) 'separo la longitud de valores en h y l
+            tx(2) = h
+            tx(3) = l
+            Int16HL(cantidad, l, h) 'separo la longitud de valores en h y l
+            tx(4) = h
+            tx(5) = l
 
             CRC.agregaCRC(tx)
 
@@ -497,26 +496,26 @@ Public Class MdbsRTU
 
 
     ''' <summary>
-    ''' h receives the low byte and l the high byte. 0x1234 gives h = &amp;H34 and l = &amp;H12.
+    ''' l receives the low byte and h the high byte. 0x1234 gives l = &amp;H34 and h = &amp;H12.
     ''' Taken as an Integer, so a Short value and a UShort address above 32767 both fit.
     ''' </summary>
-    Private Function Int16HL(ByVal val As Integer, ByRef h As Byte, ByRef l As Byte)
+    Private Function Int16HL(ByVal val As Integer, ByRef l As Byte, ByRef h As Byte)
         'uso este bloque para separar un integer de 16 byte en dos byte con el LS byte segudiod del MS byte
-        h = CByte(val And &HFF) 'tomo los 8 bits menos significativos
-        l = CByte((val And &HFF00) >> 8) 'tomo los 8 bits mas significativos y los paso a discreto
+        l = CByte(val And &HFF) 'tomo los 8 bits menos significativos
+        h = CByte((val And &HFF00) >> 8) 'tomo los 8 bits mas significativos y los paso a discreto
         Return Nothing
     End Function
 
 
     ''' <summary>
-    ''' Rebuilds l * 256 + h as a signed Short. l = &amp;H12, h = &amp;H34 gives 0x1234; l =
-    ''' &amp;HFF, h = &amp;HFE gives -2.
+    ''' Rebuilds h * 256 + l as a signed Short. h = &amp;H12, l = &amp;H34 gives 0x1234; h =
+    ''' &amp;HFF, l = &amp;HFE gives -2.
     ''' </summary>
-    Private Function HLInt16(ByRef val As Short, ByVal h As Byte, ByVal l As Byte)
+    Private Function HLInt16(ByRef val As Short, ByVal l As Byte, ByVal h As Byte)
         val = 0
-        val = val Xor l
-        val = val << 8
         val = val Xor h
+        val = val << 8
+        val = val Xor l
 
         Return Nothing
     End Function
