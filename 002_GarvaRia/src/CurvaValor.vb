@@ -180,7 +180,7 @@ Public Class CurvaValor
             'Cálculo del delta
             Dim valorExtremoIzq As Boolean = False
 
-            Dim max As Double
+            Dim min As Double
             Dim Prom As Double
             For series As Integer = 0 To Chart1.Series.Count - 1
                 Prom = 0
@@ -200,28 +200,28 @@ Public Class CurvaValor
                 valorExtremoIzq = False
 
                 'Encuentra los valores extremos
-                max = Double.MaxValue
-                Dim min As Double = Double.MinValue
+                min = Double.MaxValue
+                Dim max As Double = Double.MinValue
                 For puntoIndex = 0 To Chart1.Series(series).Points.Count - 1
                     If (Chart1.Series(series).Points(puntoIndex).XValue >= selStart And (Chart1.Series(series).Points(puntoIndex).XValue <= selEnd)) Then
-                        If Chart1.Series(series).Points(puntoIndex).YValues(0) <= max Then
-                            max = Chart1.Series(series).Points(puntoIndex).YValues(0)
-                        End If
-                        If Chart1.Series(series).Points(puntoIndex).YValues(0) >= min Then
+                        If Chart1.Series(series).Points(puntoIndex).YValues(0) <= min Then
                             min = Chart1.Series(series).Points(puntoIndex).YValues(0)
+                        End If
+                        If Chart1.Series(series).Points(puntoIndex).YValues(0) >= max Then
+                            max = Chart1.Series(series).Points(puntoIndex).YValues(0)
                         End If
                     End If
                 Next
 
                 ' Both starting values unchanged means no point fell inside the selection, so 0 is
                 ' shown.
-                If (min = Double.MinValue) And (max = Double.MaxValue) Then
-                    min = 0
+                If (max = Double.MinValue) And (min = Double.MaxValue) Then
                     max = 0
+                    min = 0
                 End If
 
                 dataGridReferencias.Rows(series).Cells(4).Value = FormatNumber(Prom)
-                dataGridReferencias.Rows(series).Cells(5).Value = FormatNumber(min - max)
+                dataGridReferencias.Rows(series).Cells(5).Value = FormatNumber(max - min)
             Next
 
             'Obtiene las formas legibles de fecha

@@ -89,7 +89,7 @@ Public Class LeeDatos
 
                     Dim comandoTemp As PaqueteDatos = paquetesDatos(x)
 
-                    Dim tempStr(0) As Short
+                    Dim datosTemp(0) As Short
 
                     ' estado becomes True only after comando04 returns, so a block whose read
                     ' failed is stored with estado False and its old values.
@@ -99,13 +99,13 @@ Public Class LeeDatos
 
                         escrituraPaquete()
 
-                        modbus.comando04(comandoTemp.direccionMemoria, tempStr, comandoTemp.longitud)
+                        modbus.comando04(comandoTemp.direccionMemoria, datosTemp, comandoTemp.longitud)
                         comandoTemp.estado = True
 
                         'En la medida de lo posible llena la variable paquetes(x)
                         For z = 0 To (paquetesDatos(x).longitud - 1)
 
-                            comandoTemp.valores(z) = tempStr(z)
+                            comandoTemp.valores(z) = datosTemp(z)
 
                         Next
                         paquetesDatos(x) = comandoTemp
@@ -238,13 +238,13 @@ Public Class LeeDatos
         Next
 
         'Cargados todos los objetos de las graficas
-        For Each eleInstantaneo As CurvaValor In layoutGraficas.Controls
+        For Each grafica As CurvaValor In layoutGraficas.Controls
 
             Dim paqtemp As New PaqueteDatos
 
-            paqtemp.direccionMemoria = eleInstantaneo.direccionMemoria
+            paqtemp.direccionMemoria = grafica.direccionMemoria
 
-            paqtemp.longitud = eleInstantaneo.valores.Count
+            paqtemp.longitud = grafica.valores.Count
 
             paqtemp.estado = True
 
@@ -364,52 +364,52 @@ Public Class LeeDatos
     ''' </summary>
     Public Sub generaListaPaquetes()
 
-        Dim vars As Integer = 50
-        Dim temp As Integer = -1
+        Dim numPacMaxVal As Integer = 50
+        Dim addressBase As Integer = -1
 
-        Dim varTemp As New PaqueteDatos
+        Dim paqTemp As New PaqueteDatos
 
         ' The -1 sentinel makes the last run of addresses get flushed into paquetesDatos; it stays
         ' in temp_generaPaquetes afterwards.
         temp_generaPaquetes.Add(-1)
 
-        Dim contador2 As Integer = 0
+        Dim registros As Integer = 0
 
-        Dim varnumero As Integer = 1
+        Dim longActual As Integer = 1
 
-        For Each lal As Integer In temp_generaPaquetes
+        For Each dirvalor As Integer In temp_generaPaquetes
             'Aqui llenamos las variables
             'Desfase por la derecha
             ' A full block starts a new one; the reset value matches neither an address nor the
             ' -1 sentinel, so the sentinel still flushes the last block.
-            If varnumero >= (vars + 1) Then
-                temp = Integer.MinValue
-                varnumero = 1
+            If longActual >= (numPacMaxVal + 1) Then
+                addressBase = Integer.MinValue
+                longActual = 1
             End If
 
-            If lal = temp Then
-                varTemp.longitud += 1
-                varTemp.valores.Add(0)
+            If dirvalor = addressBase Then
+                paqTemp.longitud += 1
+                paqTemp.valores.Add(0)
             Else
-                ' Keeps the empty varTemp created before the first address out of the list.
-                If contador2 > 0 Then
-                    paquetesDatos.Add(varTemp)
+                ' Keeps the empty paqTemp created before the first address out of the list.
+                If registros > 0 Then
+                    paquetesDatos.Add(paqTemp)
                 End If
-                varTemp = New PaqueteDatos
+                paqTemp = New PaqueteDatos
 
-                varTemp.direccionMemoria = lal
-                varTemp.longitud = 1
-                varTemp.valores = New List(Of Integer)
-                varTemp.valores.Add(0)
+                paqTemp.direccionMemoria = dirvalor
+                paqTemp.longitud = 1
+                paqTemp.valores = New List(Of Integer)
+                paqTemp.valores.Add(0)
 
-                varnumero = 1
+                longActual = 1
             End If
 
-            contador2 += 1
+            registros += 1
 
-            varnumero += 1
+            longActual += 1
 
-            temp = lal + 1
+            addressBase = dirvalor + 1
         Next
 
     End Sub

@@ -135,9 +135,9 @@ Public Class LeerPlaca
                 MDB.comando04(formBooleano.direccionMemoria, DatoEntero, 1)
                 ' BitArray index 0 is the least significant bit on little-endian hosts, e.g. &H5
                 ' sets bits 0 and 2.
-                Dim uu16 As New Collections.BitArray(BitConverter.GetBytes(DatoEntero(0)))
+                Dim bits As New Collections.BitArray(BitConverter.GetBytes(DatoEntero(0)))
 
-                formBooleano.setValorPLCAsync(uu16.Item(formBooleano.bit))
+                formBooleano.setValorPLCAsync(bits.Item(formBooleano.bit))
 
             End If
 

@@ -64,17 +64,17 @@ Public Class formNumerico
                 If signado Then
                     Me.bxNumero.Value = (valorPLC(0) / (10 ^ Me.bxNumero.DecimalPlaces))
                 Else
-                    Dim valueSigned As UInt16 = 65535 And valorPLC(0)
-                    Me.bxNumero.Value = (valueSigned / (10 ^ Me.bxNumero.DecimalPlaces))
+                    Dim valueUnsigned As UInt16 = 65535 And valorPLC(0)
+                    Me.bxNumero.Value = (valueUnsigned / (10 ^ Me.bxNumero.DecimalPlaces))
                 End If
             Else
                 ' Element 1 is the high word. The low word is masked so its sign cannot overwrite
                 ' the high bits.
-                Dim valueLow As Int32 = valorPLC(1)
-                valueLow = valueLow << 16
-                Dim valueLow2 As Int32 = valorPLC(0)
-                valueLow = valueLow Or (valueLow2 And 65535)
-                Me.bxNumero.Value = (valueLow / (10 ^ Me.bxNumero.DecimalPlaces))
+                Dim value32 As Int32 = valorPLC(1)
+                value32 = value32 << 16
+                Dim valueLow As Int32 = valorPLC(0)
+                value32 = value32 Or (valueLow And 65535)
+                Me.bxNumero.Value = (value32 / (10 ^ Me.bxNumero.DecimalPlaces))
             End If
 
         End If
