@@ -36,7 +36,7 @@ Public Class MonitorTests
             m.bxParidad.SelectedItem = "Even"
             m.bxBitParada.SelectedItem = "2"
             m.btnIniciar.PerformClick()
-            m.Button4.PerformClick()
+            m.btnEstadoBuffers.PerformClick()
             Dim c = curva(m)
             Ventanas.Esperar(Function() c.Chart1.Series(1).Points.Count >= 2, 20)
             ' The chosen stop bits reach the line; a pseudo-terminal keeps no parity to look at.
@@ -90,7 +90,7 @@ Public Class MonitorTests
         Using New Ventanas
             Dim m = monitorAbierto(5)
             m.btnIniciar.PerformClick()
-            m.Button4.PerformClick()
+            m.btnEstadoBuffers.PerformClick()
             Ventanas.Esperar(Function() textoBuffers().Contains("ERROR [DIR=30 ] [cantidad = 2 ]" & Environment.NewLine), 15)
             pausa(2)
             Assert.Equal(0, curva(m).Chart1.Series(0).Points.Count)

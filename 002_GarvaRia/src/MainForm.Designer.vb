@@ -50,7 +50,7 @@ Partial Class MainForm
         Me.btnAbrir = New System.Windows.Forms.Button()
         Me.btnConfigurarPlaca = New System.Windows.Forms.Button()
         Me.BindingSource1 = New System.Windows.Forms.BindingSource(Me.components)
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnBuscarExpansion = New System.Windows.Forms.Button()
         Me.MenuStrip1.SuspendLayout()
         CType(Me.BindingSource1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -302,26 +302,26 @@ Partial Class MainForm
         Me.btnConfigurarPlaca.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.btnConfigurarPlaca.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnBuscarExpansion
         '
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Image = My.Resources.Resources.magnifier
-        Me.Button1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Button1.Location = New System.Drawing.Point(624, 425)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(146, 38)
-        Me.Button1.TabIndex = 20
-        Me.Button1.Text = "Buscar Expansión (Modo RUN)"
-        Me.Button1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnBuscarExpansion.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnBuscarExpansion.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnBuscarExpansion.Image = My.Resources.Resources.magnifier
+        Me.btnBuscarExpansion.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnBuscarExpansion.Location = New System.Drawing.Point(624, 425)
+        Me.btnBuscarExpansion.Name = "btnBuscarExpansion"
+        Me.btnBuscarExpansion.Size = New System.Drawing.Size(146, 38)
+        Me.btnBuscarExpansion.TabIndex = 20
+        Me.btnBuscarExpansion.Text = "Buscar Expansión (Modo RUN)"
+        Me.btnBuscarExpansion.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnBuscarExpansion.UseVisualStyleBackColor = True
         '
         'MainForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(784, 491)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnBuscarExpansion)
         Me.Controls.Add(Me.btnMonitor)
         Me.Controls.Add(Me.btnDetectaExpancion)
         Me.Controls.Add(Me.MenuStrip1)
@@ -377,6 +377,6 @@ Partial Class MainForm
     Friend WithEvents btnDetectaExpancion As System.Windows.Forms.Button
     Friend WithEvents btnMonitor As System.Windows.Forms.Button
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnBuscarExpansion As System.Windows.Forms.Button
 
 End Class

@@ -195,7 +195,7 @@ Public Class MainForm
         ventanaMonitor.ShowDialog()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub btnBuscarExpansion_Click(sender As Object, e As EventArgs) Handles btnBuscarExpansion.Click
         Dim buscaPlacas As New ExpanSetupBuscaPlacas.Form1
         buscaPlacas.ShowDialog()
     End Sub

@@ -33,7 +33,7 @@ Partial Class Monitor
         Me.Label5 = New System.Windows.Forms.Label()
         Me.bxIdModbus = New System.Windows.Forms.NumericUpDown()
         Me.layoutGraficasHistoricas = New System.Windows.Forms.TableLayoutPanel()
-        Me.Button4 = New System.Windows.Forms.Button()
+        Me.btnEstadoBuffers = New System.Windows.Forms.Button()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.bxRefrescoSegundos = New System.Windows.Forms.NumericUpDown()
         Me.Label7 = New System.Windows.Forms.Label()
@@ -164,18 +164,18 @@ Partial Class Monitor
         Me.layoutGraficasHistoricas.Size = New System.Drawing.Size(800, 350)
         Me.layoutGraficasHistoricas.TabIndex = 32
         '
-        'Button4
+        'btnEstadoBuffers
         '
-        Me.Button4.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button4.ForeColor = System.Drawing.Color.DimGray
-        Me.Button4.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Button4.Location = New System.Drawing.Point(1165, 17)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(70, 38)
-        Me.Button4.TabIndex = 38
-        Me.Button4.Text = "Estado de  BUFFERS"
-        Me.Button4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.btnEstadoBuffers.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnEstadoBuffers.ForeColor = System.Drawing.Color.DimGray
+        Me.btnEstadoBuffers.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnEstadoBuffers.Location = New System.Drawing.Point(1165, 17)
+        Me.btnEstadoBuffers.Name = "btnEstadoBuffers"
+        Me.btnEstadoBuffers.Size = New System.Drawing.Size(70, 38)
+        Me.btnEstadoBuffers.TabIndex = 38
+        Me.btnEstadoBuffers.Text = "Estado de  BUFFERS"
+        Me.btnEstadoBuffers.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnEstadoBuffers.UseVisualStyleBackColor = True
         '
         'Label6
         '
@@ -366,7 +366,7 @@ Partial Class Monitor
         Me.Controls.Add(Me.btnRefrescar)
         Me.Controls.Add(Me.btnEscribir)
         Me.Controls.Add(Me.PanelConfiguracion)
-        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.btnEstadoBuffers)
         Me.Controls.Add(Me.layoutGraficasHistoricas)
         Me.Controls.Add(Me.btnFrenar)
         Me.Controls.Add(Me.btnIniciar)
@@ -398,7 +398,7 @@ Partial Class Monitor
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents bxIdModbus As System.Windows.Forms.NumericUpDown
     Friend WithEvents layoutGraficasHistoricas As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents btnEstadoBuffers As System.Windows.Forms.Button
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents bxRefrescoSegundos As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label7 As System.Windows.Forms.Label

@@ -125,14 +125,14 @@ Public Class Monitor
         lecturaDatos.bufferEscritura.Add(nuevoElemento)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub btnEstadoBuffers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEstadoBuffers.Click
         Dim monitorEstadoBuffers As New bufferStatus
         monitorEstadoBuffers.setPaquetesDatos(lecturaDatos.paquetesDatos)
         monitorEstadoBuffers.Iniciar()
         monitorEstadoBuffers.Show()
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bxRefrescoSegundos.ValueChanged
+    Private Sub bxRefrescoSegundos_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bxRefrescoSegundos.ValueChanged
         ' The spin box holds seconds from 1 to 9000, so this sets milliseconds from 1000 to
         ' 9,000,000; for example, 5 becomes 5000.
         actualizaDatosLay.tiempoRefrescoGraficas = 1000 * Me.bxRefrescoSegundos.Value

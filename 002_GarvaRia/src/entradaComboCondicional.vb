@@ -88,7 +88,7 @@ Public Class entradaComboCondicional
     ''' <summary>
     ''' Runs on every text change of txtValor and rebuilds the sub-setting panel.
     ''' </summary>
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValor.TextChanged
+    Private Sub txtValor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValor.TextChanged
         ' Clear detaches the controls without disposing them, so the same ones can be added again
         ' later.
         LayoutSubParametros.Controls.Clear()

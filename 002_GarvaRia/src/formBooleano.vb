@@ -32,7 +32,7 @@ Public Class formBooleano
         tooltip1.SetToolTip(comboComponent, "Dirección de memoria: " & direccionMemoria & ":" & bit)
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboComponent.SelectedIndexChanged
+    Private Sub comboComponent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboComponent.SelectedIndexChanged
         If comboComponent.SelectedIndex = 0 Then
 
         End If

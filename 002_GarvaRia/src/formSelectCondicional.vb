@@ -39,11 +39,11 @@ Public Class formSelectCondicional
     ''' </summary>
     Public Sub setDefaultItem(ByVal j As Integer)
         comboComponent.SelectedIndex = j
-        ComboBox1_SelectedIndexChanged(Nothing, Nothing)
+        comboComponent_SelectedIndexChanged(Nothing, Nothing)
         valorActual = comboComponent.SelectedIndex
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles comboComponent.SelectedIndexChanged
+    Private Sub comboComponent_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles comboComponent.SelectedIndexChanged
 
         ' Clear detaches the controls without disposing them, so each subgroup's controls survive
         ' and can be shown again.
