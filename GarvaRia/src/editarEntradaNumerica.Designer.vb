@@ -32,7 +32,7 @@ Partial Class editarEntradaNumerica
         '
         Me.bxNuevoValor.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.bxNuevoValor.Location = New System.Drawing.Point(12, 32)
-        Me.bxNuevoValor.Name = "NumericUpDown1"
+        Me.bxNuevoValor.Name = "bxNuevoValor"
         Me.bxNuevoValor.Size = New System.Drawing.Size(120, 29)
         Me.bxNuevoValor.TabIndex = 0
         '
@@ -40,7 +40,7 @@ Partial Class editarEntradaNumerica
         '
         Me.btnEditar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnEditar.Location = New System.Drawing.Point(139, 32)
-        Me.btnEditar.Name = "Button1"
+        Me.btnEditar.Name = "btnEditar"
         Me.btnEditar.Size = New System.Drawing.Size(119, 29)
         Me.btnEditar.TabIndex = 1
         Me.btnEditar.Text = "EDITAR"
