@@ -11,10 +11,10 @@ Public Class Ventanas
     Public ReadOnly Mensajes As New List(Of String)
     Private ReadOnly cerrados As New HashSet(Of Form)
     Private activo As Boolean = True
+    Private ReadOnly hilo As New Thread(AddressOf vigilar)
 
     Public Sub New()
         IO.Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
-        Dim hilo As New Thread(AddressOf vigilar)
         hilo.IsBackground = True
         hilo.Start()
     End Sub
@@ -82,7 +82,9 @@ Public Class Ventanas
         mdb.desconectar()
     End Sub
 
+    ''' <summary>Waits for the watcher to end, so it cannot close the next test's message box.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         activo = False
+        hilo.Join()
     End Sub
 End Class
